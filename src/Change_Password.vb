@@ -1,0 +1,32 @@
+Imports System.Data.OleDb
+
+Public Class Change_Password
+
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+
+        Dim f = MsgBox("Do You Want To Save New Password ? ", vbYesNo)
+        If f = vbNo Then
+            Exit Sub
+        End If
+
+        Dim abc As String
+        abc = Application.StartupPath + "\data.mdb"
+
+        Dim conn As New OleDbConnection
+        Dim cmd As New OleDbCommand
+        cmd.Connection = conn
+        'OLEDB connection string
+        conn.ConnectionString = ("Provider=Microsoft.Jet.OLEDB.4.0;" + _
+           ("Data Source= '" + (abc + ("';Jet OLEDB:Database Password="))))
+        conn.Open()
+        ' Write the SQL Statement for database here'
+
+        cmd.CommandText = "update userpass set password1=? where username='admin'"
+        cmd.Parameters.AddWithValue("?", password1.Text)
+        cmd.ExecuteNonQuery()
+
+        conn.Close()
+        Me.Close()
+
+    End Sub
+End Class

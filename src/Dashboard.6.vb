@@ -1,0 +1,250 @@
+Imports System.Data.OleDb
+Imports CrystalDecisions.CrystalReports.Engine
+Imports Excel = Microsoft.Office.Interop.Excel
+Partial Public Class DashBoard
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Builds a new, visible Excel workbook: a title in row 1, seven column headers in row 2, then
+    ''' one formatted row per drcrtemp record starting at row 3.
+    ''' </summary>
+    Private Sub Button14_Click(sender As Object, e As EventArgs) Handles Button14.Click
+
+        ' This throws if no row is selected in temp, and it does so before the connection or Excel
+        ' is opened.
+        Dim bnkcd As String = temp.SelectedRows(0).Cells(0).Value
+        Dim datacodeall As String = Application.StartupPath & "\data.mdb"
+
+        Dim cn5 As OleDbConnection = New OleDbConnection
+        Dim cmdmain5 As OleDbCommand = New OleDbCommand
+        cmdmain5.Connection = cn5
+        Dim cmdmain9 As OleDbCommand = New OleDbCommand
+        cmdmain9.Connection = cn5
+        ' The database is data.mdb in the executable's folder. The Jet 4.0 provider has no 64-bit
+        ' version, so this works only in a 32-bit process.
+        cn5.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source= '" & datacodeall & "';Jet OLEDB:Database Password="
+        cn5.Open()
+
+        Dim dr5 As OleDbDataReader
+        Dim d1 As DateTime = dated.Value
+
+        Dim d2 As DateTime = dated1.Value
+        Dim d11 As DateTime
+        'Opens the excel
+        Dim ObjExcel As Excel.Application = CreateObject("Excel.Application")
+        Dim MyWorkbooks As Excel.Workbook
+        Dim MySheet As Excel.Worksheet
+
+        'creates a new workbook
+        MyWorkbooks = ObjExcel.Workbooks.Add
+        'Shows the excel
+        ObjExcel.Visible = True
+
+        MySheet = MyWorkbooks.ActiveSheet
+        ' This replaces the active sheet just fetched and looks the sheet up by name, so the new
+        ' workbook's first sheet must be called Sheet1 or this call throws.
+        MySheet = MyWorkbooks.Worksheets("Sheet1")
+        Dim cval As Object 'Cell Value
+
+        Dim cnti As Long = 0
+
+        Dim cntj As Long = 0
+
+        ' Excel rows are 1-based, so the counter starts at 1 for the title. It is then bumped once
+        ' for the header row and once per record.
+        cnti = cnti + 1
+
+        Dim celll As String = "A" & cnti
+        cval = MySheet.Range(celll)
+        cval.Font.Size = "14"
+        cval.Font.Bold = True
+        cval.Font.color = Color.DarkBlue
+        cval.Borders(Excel.XlBordersIndex.xlEdgeTop).LineStyle = Excel.XlLineStyle.xlContinuous
+        cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlContinuous
+        cval.Borders(Excel.XlBordersIndex.xlEdgeTop).Color = Color.Black
+        cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).Color = Color.Black
+        cval.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
+        cval.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
+
+        cval.Value = ("Daybook")
+        cnti = cnti + 1
+        celll = "A" & cnti
+        cval = MySheet.Range(celll)
+        cval.Font.Size = "12"
+        cval.Font.Bold = True
+        cval.Font.color = Color.Black
+        cval.Borders(Excel.XlBordersIndex.xlEdgeTop).LineStyle = Excel.XlLineStyle.xlContinuous
+        cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlContinuous
+        cval.Borders(Excel.XlBordersIndex.xlEdgeTop).Color = Color.Black
+        cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).Color = Color.Black
+        cval.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
+        cval.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
+        cval.Value = ("Date")
+        celll = "B" & cnti
+        cval = MySheet.Range(celll)
+        cval.Font.Size = "12"
+        cval.Font.Bold = True
+        cval.Font.color = Color.Black
+        cval.Borders(Excel.XlBordersIndex.xlEdgeTop).LineStyle = Excel.XlLineStyle.xlContinuous
+        cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlContinuous
+        cval.Borders(Excel.XlBordersIndex.xlEdgeTop).Color = Color.Black
+        cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).Color = Color.Black
+        cval.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
+        cval.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
+        cval.Value = ("Party Name")
+        celll = "C" & cnti
+        cval = MySheet.Range(celll)
+        cval.Font.Size = "12"
+        cval.Font.Bold = True
+        cval.Font.color = Color.Black
+        cval.Borders(Excel.XlBordersIndex.xlEdgeTop).LineStyle = Excel.XlLineStyle.xlContinuous
+        cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlContinuous
+        cval.Borders(Excel.XlBordersIndex.xlEdgeTop).Color = Color.Black
+        cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).Color = Color.Black
+        cval.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
+        cval.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
+        cval.Value = ("Debit")
+        celll = "D" & cnti
+        cval = MySheet.Range(celll)
+        cval.Font.Size = "12"
+        cval.Font.Bold = True
+        cval.Font.color = Color.Black
+        cval.Borders(Excel.XlBordersIndex.xlEdgeTop).LineStyle = Excel.XlLineStyle.xlContinuous
+        cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlContinuous
+        cval.Borders(Excel.XlBordersIndex.xlEdgeTop).Color = Color.Black
+        cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).Color = Color.Black
+        cval.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
+        cval.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
+        cval.Value = ("Credit")
+        celll = "E" & cnti
+        cval = MySheet.Range(celll)
+        cval.Font.Size = "12"
+        cval.Font.Bold = True
+        cval.Font.color = Color.Black
+        cval.Borders(Excel.XlBordersIndex.xlEdgeTop).LineStyle = Excel.XlLineStyle.xlContinuous
+        cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlContinuous
+        cval.Borders(Excel.XlBordersIndex.xlEdgeTop).Color = Color.Black
+        cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).Color = Color.Black
+        cval.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
+        cval.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
+        cval.Value = ("VchNo")
+        celll = "F" & cnti
+        cval = MySheet.Range(celll)
+        cval.Font.Size = "12"
+        cval.Font.Bold = True
+        cval.Font.color = Color.Black
+        cval.Borders(Excel.XlBordersIndex.xlEdgeTop).LineStyle = Excel.XlLineStyle.xlContinuous
+        cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlContinuous
+        cval.Borders(Excel.XlBordersIndex.xlEdgeTop).Color = Color.Black
+        cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).Color = Color.Black
+        cval.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
+        cval.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
+        cval.Value = ("VChType")
+        celll = "G" & cnti
+        cval = MySheet.Range(celll)
+        cval.Font.Size = "12"
+        cval.Font.Bold = True
+        cval.Font.color = Color.Black
+        cval.Borders(Excel.XlBordersIndex.xlEdgeTop).LineStyle = Excel.XlLineStyle.xlContinuous
+        cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlContinuous
+        cval.Borders(Excel.XlBordersIndex.xlEdgeTop).Color = Color.Black
+        cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).Color = Color.Black
+        cval.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
+        cval.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
+        cval.Value = ("Remark")
+        ' Every row of drcrtemp is read, ordered by dated1. If the table is empty, the loop never
+        ' runs and the sheet keeps only the title and header rows.
+        cmdmain9.CommandText = "select * from drcrtemp    order by dated1  "
+        dr5 = cmdmain9.ExecuteReader
+
+
+        ' Each cell costs several separate COM calls, and Excel is already visible, so large
+        ' tables fill slowly while the user watches.
+        Do While dr5.Read
+            cnti = cnti + 1
+
+            ' Columns A to G take reader fields 0, 5, 6, 7, 2, 3 and 9 by position, so adding or
+            ' reordering columns in drcrtemp shifts every value because the query uses select *.
+            celll = "A" & cnti
+            cval = MySheet.Range(celll)
+            cval.Font.Size = "10"
+            cval.Font.color = Color.Black
+            cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlDash
+            cval.Borders(Excel.XlBordersIndex.xlEdgeTop).Color = Color.Black
+            cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).Color = Color.Black
+            cval.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
+            cval.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
+            cval.Value = (dr5(0))
+            celll = "B" & cnti
+            cval = MySheet.Range(celll)
+            cval.Font.Size = "10"
+            cval.Font.color = Color.Black
+            cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlDash
+            cval.Borders(Excel.XlBordersIndex.xlEdgeTop).Color = Color.Black
+            cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).Color = Color.Black
+            cval.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
+            cval.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
+            cval.Value = (dr5(5))
+            celll = "C" & cnti
+            cval = MySheet.Range(celll)
+            cval.Font.Size = "10"
+            cval.Font.color = Color.Black
+            cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlDash
+            cval.Borders(Excel.XlBordersIndex.xlEdgeTop).Color = Color.Black
+            cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).Color = Color.Black
+            cval.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
+            cval.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
+            ' FormatCurrency returns a string in the current culture's currency format, so columns
+            ' C and D hold text, not numbers; under en-US, 1500 becomes "$1,500.00" and Excel
+            ' formulas will not sum it.
+            cval.Value = (FormatCurrency(dr5(6)))
+            celll = "D" & cnti
+            cval = MySheet.Range(celll)
+            cval.Font.Size = "10"
+            cval.Font.color = Color.Black
+            cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlDash
+            cval.Borders(Excel.XlBordersIndex.xlEdgeTop).Color = Color.Black
+            cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).Color = Color.Black
+            cval.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
+            cval.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
+            cval.Value = (FormatCurrency(dr5(7)))
+            celll = "E" & cnti
+            cval = MySheet.Range(celll)
+            cval.Font.Size = "10"
+            cval.Font.color = Color.Black
+            cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlDash
+            cval.Borders(Excel.XlBordersIndex.xlEdgeTop).Color = Color.Black
+            cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).Color = Color.Black
+            cval.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
+            cval.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
+            cval.Value = (dr5(2))
+            celll = "F" & cnti
+            cval = MySheet.Range(celll)
+            cval.Font.Size = "10"
+            cval.Font.color = Color.Black
+            cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlDash
+            cval.Borders(Excel.XlBordersIndex.xlEdgeTop).Color = Color.Black
+            cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).Color = Color.Black
+            cval.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
+            cval.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
+            cval.Value = (dr5(3))
+            celll = "G" & cnti
+            cval = MySheet.Range(celll)
+            cval.Font.Size = "10"
+            cval.Font.color = Color.Black
+            cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlDash
+            cval.Borders(Excel.XlBordersIndex.xlEdgeTop).Color = Color.Black
+            cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).Color = Color.Black
+            cval.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
+            cval.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
+            cval.Value = (dr5(9))
+        Loop
+        dr5.Close()
+        cn5.Close()
+
+        ' This runs after all rows are written so the widths fit the longest value in each column,
+        ' including the headers.
+        MySheet.Columns.AutoFit()
+
+    End Sub
+End Class
