@@ -76,6 +76,7 @@ Partial Public Class DashBoard
         Me.Button3 = New System.Windows.Forms.Button()
         Me.Button2 = New System.Windows.Forms.Button()
         Me.Button1 = New System.Windows.Forms.Button()
+        Me.brarovo = New System.Windows.Forms.Label()
         Me.Panel1.SuspendLayout()
         Me.Panel3.SuspendLayout()
         CType(Me.temp1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -115,6 +116,7 @@ Partial Public Class DashBoard
         Me.Panel3.Controls.Add(Me.Label1)
         Me.Panel3.Controls.Add(Me.temp1)
         Me.Panel3.Controls.Add(Me.temp)
+        Me.Panel3.Controls.Add(Me.brarovo)
         Me.Panel3.Location = New System.Drawing.Point(3, 57)
         Me.Panel3.Name = "Panel3"
         Me.Panel3.Size = New System.Drawing.Size(985, 590)
@@ -355,6 +357,15 @@ Partial Public Class DashBoard
         Me.temp.StandardTab = True
         Me.temp.TabIndex = 48
         Me.temp.VirtualMode = True
+        '
+        'brarovo
+        '
+        Me.brarovo.AutoSize = True
+        Me.brarovo.Location = New System.Drawing.Point(640, 554)
+        Me.brarovo.Name = "brarovo"
+        Me.brarovo.Size = New System.Drawing.Size(41, 16)
+        Me.brarovo.TabIndex = 263
+        Me.brarovo.Text = "brarovo"
         '
         'Panel2
         '

@@ -1,0 +1,5 @@
+Module Program
+    Sub Main()
+        Application.Run(DashBoard)
+    End Sub
+End Module
