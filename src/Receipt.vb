@@ -573,6 +573,7 @@ Public Class Receipt
         DashBoard.balcalculateclass(cucode.Text)
         DashBoard.drcrgridclass(cucode.Text)
         cucode.Text = ""
+        brarovo.Text = ""
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
@@ -643,5 +644,6 @@ Public Class Receipt
         DashBoard.balcalculateclass(cucode.Text)
         DashBoard.drcrgridclass(cucode.Text)
         cucode.Text = ""
+        brarovo.Text = ""
     End Sub
 End Class

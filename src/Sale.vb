@@ -542,6 +542,7 @@ Public Class Sale
             DashBoard.drcrgridclass(cucode.Text)
 
             cucode.Text = ""
+            brarovo.Text = ""
         End If
     End Sub
 
@@ -605,6 +606,7 @@ Public Class Sale
             DashBoard.drcrgridclass(cucode.Text)
 
             cucode.Text = ""
+            brarovo.Text = ""
         End If
     End Sub
 End Class

@@ -5,11 +5,11 @@ Public Class DashBoardTests
     Private Shared ReadOnly Dec1 As New Date(2026, 12, 1)
     Private Shared ReadOnly Feb1 As New Date(2027, 2, 1)
 
-    ' Ravi Traders opens at 1,000 on 1/15/2026, with a Sale of 500 on 2/1/2027 saved before a Receipt
-    ' of 300 on 12/1/2026; Mohan Stores opens at 200 on credit.
+    ' Mohan Stores opens at 200 on credit; Ravi Traders at 1,000 on 1/15/2026, with a Sale of 500 on
+    ' 2/1/2027 saved before a Receipt of 300 on 12/1/2026.
     Private Shared Sub Entries()
-        AddParty("Ravi Traders", "1000", Jan15)
         AddParty("Mohan Stores", "200", Jan15, "Credit")
+        AddParty("Ravi Traders", "1000", Jan15)
         SaveVoucher(OpenVoucher("Sale"), "Ravi", "500", Feb1)
         SaveVoucher(OpenVoucher("Receipt"), "Ravi", "300", Dec1)
     End Sub
@@ -50,9 +50,6 @@ Public Class DashBoardTests
         Run(Sub()
                 Entries()
                 Dim dash = Forms.DashBoard
-                SelectParty("Mohan Stores")
-                Press(dash.temp, Keys.Enter)
-                Assert.Equal({Money(-200)}, Column(dash.temp1, "Balance"))
                 SelectParty("Ravi Traders")
                 Press(dash.temp, Keys.Enter)
                 Assert.Equal({CStr(Jan15), CStr(Dec1), CStr(Feb1)}, Column(dash.temp1, "Date"))
@@ -93,7 +90,7 @@ Public Class DashBoardTests
         Run(Sub()
                 Entries()
                 SelectParty("Ravi Traders")
-                Assert.Equal({"Party Detail,,,", "ID,Name,Balance,Remark", Row("1", "Ravi Traders", Money(1200), ""), Row("2", "Mohan Stores", Money(-200), "")},
+                Assert.Equal({"Party Detail,,,", "ID,Name,Balance,Remark", Row("1", "Mohan Stores", Money(-200), ""), Row("2", "Ravi Traders", Money(1200), "")},
                              Book(Sub() Answer(DialogResult.Yes, Sub() Forms.DashBoard.Button13.PerformClick())))
             End Sub)
     End Sub

@@ -128,11 +128,11 @@ Module Ui
         Answer(DialogResult.Yes, Sub() CType(Field(form, "Button1"), Button).PerformClick())
     End Sub
 
-    ' The dashboard's party row with that name, selected.
+    ' The dashboard's party row with that name made the current one, as a click on it does. Enter
+    ' then also moves the grid on to the next row, so the tests press it on the last one.
     Public Sub SelectParty(name As String)
         Dim temp = Forms.DashBoard.temp
-        temp.ClearSelection()
-        temp.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Party Name").Value) = name).Selected = True
+        temp.CurrentCell = temp.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Party Name").Value) = name).Cells(0)
     End Sub
 
     ' A row of cells as a CSV file holds it.
