@@ -77,7 +77,7 @@ Namespace Global.Microsoft.Office.Interop.Excel
 
         Public ReadOnly Property Range(cell As String) As Range
             Get
-                Return New Range(Me, cell.ToUpperInvariant())
+                Return New Range(Me, cell)
             End Get
         End Property
 
@@ -120,7 +120,6 @@ Namespace Global.Microsoft.Office.Interop.Excel
     Public Class Range
         Private ReadOnly sheet As Worksheet
         Private ReadOnly cell As String
-        Private cellValue As Object
 
         Friend Sub New(sheet As Worksheet, cell As String)
             Me.sheet = sheet
@@ -135,12 +134,8 @@ Namespace Global.Microsoft.Office.Interop.Excel
             Return New Format
         End Function
 
-        Public Property Value As Object
-            Get
-                Return cellValue
-            End Get
+        Public WriteOnly Property Value As Object
             Set(value As Object)
-                cellValue = value
                 sheet.SetCell(cell, value)
             End Set
         End Property

@@ -3,6 +3,7 @@
 Public Class VoucherTests
     Private Shared ReadOnly Jan15 As New Date(2026, 1, 15)
     Private Shared ReadOnly Dec1 As New Date(2026, 12, 1)
+    Public Shared ReadOnly Property Vouchers As New TheoryData(Of String, Boolean) From {{"Purchase", False}, {"Sale", True}, {"Payment", True}, {"Receipt", False}}
 
     ' The party's entries on the dashboard as amounts: the debit and credit of each, then the balances.
     Private Shared Function Ledger() As String()
@@ -26,11 +27,7 @@ Public Class VoucherTests
         Assert.Equal({"This Voucher No Already Do You Want To Edit ? "}, Answer(DialogResult.Yes, Sub() Press(Field(form, "vchno"), Keys.Enter)))
     End Sub
 
-    <Theory>
-    <InlineData("Purchase", False)>
-    <InlineData("Sale", True)>
-    <InlineData("Payment", True)>
-    <InlineData("Receipt", False)>
+    <Theory, MemberData(NameOf(Vouchers))>
     Public Sub NewVoucherIsSavedForThePartyFoundAndShownInItsLedger(name As String, debit As Boolean)
         Run(Sub()
                 AddParty("Mohan Stores", "0", Jan15)
@@ -43,11 +40,7 @@ Public Class VoucherTests
             End Sub)
     End Sub
 
-    <Theory>
-    <InlineData("Purchase", False)>
-    <InlineData("Sale", True)>
-    <InlineData("Payment", True)>
-    <InlineData("Receipt", False)>
+    <Theory, MemberData(NameOf(Vouchers))>
     Public Sub UsedNumberLoadsTheVoucherAndSaveReplacesIt(name As String, debit As Boolean)
         Run(Sub()
                 AddParty("Ravi Traders", "1000", Jan15)
@@ -66,11 +59,7 @@ Public Class VoucherTests
             End Sub)
     End Sub
 
-    <Theory>
-    <InlineData("Purchase", False)>
-    <InlineData("Sale", True)>
-    <InlineData("Payment", True)>
-    <InlineData("Receipt", False)>
+    <Theory, MemberData(NameOf(Vouchers))>
     Public Sub DeleteRemovesTheLoadedVoucher(name As String, debit As Boolean)
         Run(Sub()
                 AddParty("Ravi Traders", "1000", Jan15)
