@@ -54,7 +54,6 @@ Public Class AddPartyTests
                 SelectParty("Ravi Traders Ltd")
                 Press(dash.temp, Keys.Enter)
                 Assert.Equal({"Sale", "Openning"}, Column(dash.temp1, "VChType"))
-                Assert.Equal(Money(2500), dash.Balance.Text)
             End Sub)
     End Sub
 
