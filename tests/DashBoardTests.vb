@@ -14,6 +14,16 @@ Public Class DashBoardTests
         SaveVoucher(OpenVoucher("Receipt"), "Ravi", "300", Dec1)
     End Sub
 
+    ' The entries, and DayBook pressed on the dashboard for the dates From..To.
+    Private Shared Function DayBook(from As Date, upTo As Date) As Global.QuavaVo.DashBoard
+        Entries()
+        Dim dash = Forms.DashBoard
+        dash.dated.Value = from
+        dash.dated1.Value = upTo
+        dash.Button6.PerformClick()
+        Return dash
+    End Function
+
     <Fact>
     Public Sub PartyListShowsEveryPartyAndTheNetBalance()
         Run(Sub()
@@ -74,11 +84,7 @@ Public Class DashBoardTests
     <Fact>
     Public Sub DayBookShowsTheEntriesFromTo()
         Run(Sub()
-                Entries()
-                Dim dash = Forms.DashBoard
-                dash.dated.Value = Dec1
-                dash.dated1.Value = Feb1
-                dash.Button6.PerformClick()
+                Dim dash = DayBook(Dec1, Feb1)
                 Assert.Equal({CStr(Dec1), CStr(Feb1)}, Column(dash.temp1, "Date"))
                 Assert.Equal({Money(0), Money(500)}, Column(dash.temp1, "Debit"))
                 Assert.Equal({Money(300), Money(0)}, Column(dash.temp1, "Credit"))
@@ -110,11 +116,7 @@ Public Class DashBoardTests
     <Fact>
     Public Sub DayBookExcelExportWritesTheDayBook()
         Run(Sub()
-                Entries()
-                Dim dash = Forms.DashBoard
-                dash.dated.Value = Feb1
-                dash.dated1.Value = Feb1
-                dash.Button6.PerformClick()
+                Dim dash = DayBook(Feb1, Feb1)
                 SelectParty("Ravi Traders")
                 Assert.Equal({"Daybook,,,,,,", "Date,Party Name,Debit,Credit,VchNo,VChType,Remark", Row(CStr(Feb1), "Ravi Traders", Money(500), Money(0), "1", "Sale", "")},
                              Book(Sub() dash.Button14.PerformClick()))
