@@ -506,7 +506,8 @@ Public Class Add_Party
 
                 ' Only the opening row of drcr (vchno '0') is removed here. Other drcr rows for
                 ' this code stay and keep pointing at the same cucode, so the code must not change
-                ' on edit.
+                ' on edit, whatever Enter on the name proposed.
+                cucode.Text = brarovo.Text
                 cmd1.CommandText = "delete from ledgerdetail where cucode=?"
                 cmd1.Parameters.AddWithValue("?", brarovo.Text)
                 cmd1.ExecuteNonQuery()
@@ -535,7 +536,8 @@ Public Class Add_Party
             cmd1.ExecuteNonQuery()
             cmd1.Parameters.Clear()
             ' The Debit and Credit statements differ only in which column gets the balance. Here
-            ' it is debit, with credit as '0'. In the Credit branch the two are swapped.
+            ' it is debit, with credit as '0'. In the Credit branch the two are swapped
+            ' and the amount goes in without its sign, so -200 typed as Credit is a credit of 200.
             cmd1.CommandText = "insert into drcr(dated,dated1,vchno,vchtype,cucode,particular,debit,credit,balance,remark)values(?,?,'" & 0 & "','" & "Openning" & "',?,?,?,'" & 0 & "','" & 0 & "',?)"
             ' Both date columns get the picker value converted to text in the current culture, not
             ' a date type.
@@ -572,7 +574,7 @@ Public Class Add_Party
                 dr.Close()
                 cucode.Text = brbr + 1
             Else
-
+                cucode.Text = brarovo.Text
                 cmd1.CommandText = "delete from ledgerdetail where cucode=?"
                 cmd1.Parameters.AddWithValue("?", brarovo.Text)
                 cmd1.ExecuteNonQuery()
@@ -602,7 +604,7 @@ Public Class Add_Party
             cmd1.Parameters.AddWithValue("?", CStr(dated.Value))
             cmd1.Parameters.AddWithValue("?", cucode.Text)
             cmd1.Parameters.AddWithValue("?", partyname.Text)
-            cmd1.Parameters.AddWithValue("?", balance.Text)
+            cmd1.Parameters.AddWithValue("?", FormatCurrency(Math.Abs(CDec(balance.Text))))
             cmd1.Parameters.AddWithValue("?", remark.Text)
             cmd1.ExecuteNonQuery()
             cmd1.Parameters.Clear()
@@ -698,24 +700,38 @@ Public Class Add_Party
 
         Dim found As Boolean = dr.Read()
         If found Then
-            ' These indexes follow the table's column order from select *. Index 7 is read as the
-            ' balance. The remark column is not copied into the form.
+            ' These indexes follow the table's column order from select *.
             brarovo.Text = dr(0)
             partyname.Text = dr(1)
             contactno.Text = dr(2)
             email.Text = dr(3)
             address.Text = dr(4)
-            balance.Text = FormatCurrency(dr(7))
-            ' Zero or a negative balance shows as Credit and a positive one as Debit.
-            ' balance_KeyDown uses the same rule.
-            If dr(7) <= 0 Then
-                drcr.Text = "Credit"
-            Else
-                drcr.Text = "Debit"
-            End If
+            remark.Text = dr(5)
         End If
 
         dr.Close()
+        If found Then
+            ' The opening fields come from the party's opening entry (vchno 0), not from
+            ' ledgerdetail's balance, which is the running total.
+            cmd1.CommandText = "select dated,debit,credit from drcr where cucode=? and vchno=?"
+            cmd1.Parameters.Clear()
+            cmd1.Parameters.AddWithValue("?", brarovo.Text)
+            cmd1.Parameters.AddWithValue("?", "0")
+            dr = cmd1.ExecuteReader
+            If dr.Read() Then
+                dated.Value = dr(0)
+                Dim am As Decimal = CDec(dr(1)) - CDec(dr(2))
+                balance.Text = FormatCurrency(am)
+                ' A debit shows as Debit, and zero or a credit, shown negative, as Credit.
+                ' balance_KeyDown uses the same rule, so Enter on the amount keeps the side.
+                If am <= 0 Then
+                    drcr.Text = "Credit"
+                Else
+                    drcr.Text = "Debit"
+                End If
+            End If
+            dr.Close()
+        End If
 
 
         con1.Close()

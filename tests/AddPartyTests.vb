@@ -22,7 +22,7 @@ Public Class AddPartyTests
     <Fact>
     Public Sub NewPartyWithACreditOpeningOwesItsBalance()
         Run(Sub()
-                AddParty("Mohan Stores", "200", Jan15, "Credit")
+                AddParty("Mohan Stores", "-200", Jan15)
                 Dim dash = Forms.DashBoard
                 Assert.Equal({Money(-200)}, Column(dash.temp, "Balance"))
                 SelectParty("Mohan Stores")
@@ -32,28 +32,40 @@ Public Class AddPartyTests
             End Sub)
     End Sub
 
+    ' Each party's row on the dashboard but its balance, which a voucher leaves as it was, then the
+    ' entries that its ledger shows, cell by cell.
+    Private Shared Function Shown() As String()
+        Dim cells As New List(Of String)
+        For Each party In Forms.DashBoard.temp.Rows.Cast(Of DataGridViewRow).ToList()
+            cells.AddRange(party.Cells.Cast(Of DataGridViewCell).Where(Function(c) c.OwningColumn.Name <> "Balance").Select(Function(c) CStr(c.Value)))
+            SelectParty(CStr(party.Cells("Party Name").Value))
+            For Each entry As DataGridViewRow In Forms.DashBoard.temp1.Rows
+                cells.AddRange(entry.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value)))
+            Next
+        Next
+        Return cells.ToArray()
+    End Function
+
     <Fact>
-    Public Sub CodeTypedLoadsThePartyAndSaveReplacesItUnderTheSameCode()
+    Public Sub PartyOpenedFromTheDashboardKeepsItsCodeRemarkOpeningAndEntriesWhenSaved()
         Run(Sub()
-                AddParty("Mohan Stores", "0", Jan15)
-                AddParty("Ravi Traders", "1500", Jan15)
-                SaveVoucher(OpenVoucher("Sale"), "Ravi", "500", Jan15.AddDays(1))
-                Forms.DashBoard.Button1.PerformClick()
-                Dim form = Forms.Add_Party
-                Type(form.cucode, "2")
-                Assert.Equal("Ravi Traders", form.partyname.Text)
-                Assert.Equal(Money(2000), form.balance.Text)
-                Assert.Equal("Debit", form.drcr.Text)
-                form.partyname.Text = "Ravi Traders Ltd"
-                form.contactno.Text = "98100"
-                Answer(DialogResult.Yes, Sub() form.Button1.PerformClick())
-                Dim dash = Forms.DashBoard
-                Assert.Equal({"1", "2"}, Column(dash.temp, "ID"))
-                Assert.Equal({"Mohan Stores", "Ravi Traders Ltd"}, Column(dash.temp, "Party Name"))
-                Assert.Equal({"", "98100"}, Column(dash.temp, "ContactNo"))
-                SelectParty("Ravi Traders Ltd")
-                Press(dash.temp, Keys.Enter)
-                Assert.Equal({"Sale", "Openning"}, Column(dash.temp1, "VChType"))
+                AddParty("Acme Traders", "1500", Jan15, contact:="555-0101", remark:="cloth")
+                AddParty("Bolt Supplies", "-300", Jan15.AddDays(1), contact:="555-0202", remark:="steel")
+                SaveVoucher(OpenVoucher("Sale"), "Acme", "500", Jan15.AddDays(2))
+                SaveVoucher(OpenVoucher("Purchase"), "Bolt", "450", Jan15.AddDays(3))
+                Dim before = Shown()
+                For Each party In {"Acme Traders", "Bolt Supplies"}
+                    OpenParty(party)
+                    Dim form = Forms.Add_Party
+                    Answer(DialogResult.OK, Sub() Press(form.partyname, Keys.Enter))
+                    form.contactno.Text = form.contactno.Text.Replace("-0", "-9")
+                    For Each box As Control In {form.contactno, form.email, form.address, form.remark, form.dated, form.balance, form.drcr}
+                        Press(box, Keys.Enter)
+                    Next
+                    Answer(DialogResult.Yes, Sub() form.Button1.PerformClick())
+                Next
+                Assert.Equal(before.Select(Function(c) c.Replace("555-0", "555-9")), Shown())
+                Assert.Equal({Money(2000), Money(-750)}, Column(Forms.DashBoard.temp, "Balance"))
             End Sub)
     End Sub
 

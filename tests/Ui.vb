@@ -95,12 +95,13 @@ Module Ui
 
     ' Add Party on the dashboard: the name, Enter, the contact, the date and the opening balance,
     ' Enter, Debit or Credit as proposed unless one is chosen, and Save And Edit answered Yes.
-    Public Sub AddParty(name As String, opening As String, dated As Date, Optional drcr As String = Nothing, Optional contact As String = "")
+    Public Sub AddParty(name As String, opening As String, dated As Date, Optional drcr As String = Nothing, Optional contact As String = "", Optional remark As String = "")
         Forms.DashBoard.Button1.PerformClick()
         Dim form = Forms.Add_Party
         form.partyname.Text = name
         Press(form.partyname, Keys.Enter)
         form.contactno.Text = contact
+        form.remark.Text = remark
         form.dated.Value = dated
         form.balance.Text = opening
         Press(form.balance, Keys.Enter)
@@ -128,11 +129,20 @@ Module Ui
         Answer(DialogResult.Yes, Sub() CType(Field(form, "Button1"), Button).PerformClick())
     End Sub
 
-    ' The dashboard's party row with that name made the current one, as a click on it does. Enter
-    ' then also moves the grid on to the next row, so the tests press it on the last one.
+    ' The dashboard's party row with that name clicked: it is the current one and its ledger is
+    ' shown. Enter then also moves the grid on to the next row, so the tests press it on the last one.
     Public Sub SelectParty(name As String)
         Dim temp = Forms.DashBoard.temp
         temp.CurrentCell = temp.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Party Name").Value) = name).Cells(0)
+        Raise(temp, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+    End Sub
+
+    ' Shift+Enter on the party's dashboard row: the party form opens on its code, and the keys are
+    ' released in the code box, where the focus has gone.
+    Public Sub OpenParty(name As String)
+        SelectParty(name)
+        Raise(Forms.DashBoard.temp, "OnKeyDown", New KeyEventArgs(Keys.Enter Or Keys.Shift))
+        Raise(Forms.Add_Party.cucode, "OnKeyUp", New KeyEventArgs(Keys.Enter Or Keys.Shift))
     End Sub
 
     ' A row of cells as a CSV file holds it.
