@@ -38,7 +38,7 @@ Public Class AddPartyTests
         Dim cells As New List(Of String)
         For Each party In Forms.DashBoard.temp.Rows.Cast(Of DataGridViewRow).ToList()
             cells.AddRange(party.Cells.Cast(Of DataGridViewCell).Where(Function(c) c.OwningColumn.Name <> "Balance").Select(Function(c) CStr(c.Value)))
-            SelectParty(CStr(party.Cells("Party Name").Value))
+            ClickParty(CStr(party.Cells("Party Name").Value))
             For Each entry As DataGridViewRow In Forms.DashBoard.temp1.Rows
                 cells.AddRange(entry.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value)))
             Next

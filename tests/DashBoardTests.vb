@@ -74,10 +74,10 @@ Public Class DashBoardTests
         Run(Sub()
                 AddParty("Ravi Traders", "0", Jan15)
                 AddParty("Mohan Stores", "0", Jan15)
-                SelectParty("Mohan Stores")
-                Press(Forms.DashBoard.temp, Keys.Enter Or Keys.Shift)
+                OpenParty("Mohan Stores")
                 Assert.True(Forms.Add_Party.Visible)
                 Assert.Equal("2", Forms.Add_Party.cucode.Text)
+                Assert.Equal("Mohan Stores", Forms.Add_Party.partyname.Text)
             End Sub)
     End Sub
 

@@ -129,12 +129,17 @@ Module Ui
         Answer(DialogResult.Yes, Sub() CType(Field(form, "Button1"), Button).PerformClick())
     End Sub
 
-    ' The dashboard's party row with that name clicked: it is the current one and its ledger is
-    ' shown. Enter then also moves the grid on to the next row, so the tests press it on the last one.
+    ' The dashboard's party row with that name made the current one, as a click on it does. Enter
+    ' then also moves the grid on to the next row, so the tests press it on the last one.
     Public Sub SelectParty(name As String)
         Dim temp = Forms.DashBoard.temp
         temp.CurrentCell = temp.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Party Name").Value) = name).Cells(0)
-        Raise(temp, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+    End Sub
+
+    ' The dashboard's party row with that name clicked: its ledger is shown.
+    Public Sub ClickParty(name As String)
+        SelectParty(name)
+        Raise(Forms.DashBoard.temp, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
     End Sub
 
     ' Shift+Enter on the party's dashboard row: the party form opens on its code, and the keys are
