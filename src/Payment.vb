@@ -91,10 +91,12 @@ Public Class Payment
                 ' so an unused number goes on to the party name.
                 vch = myh.ExecuteScalar()
                 If vch = "" Then
+                    brarovo.Text = ""
                     partyname.Focus()
                 Else
                     Dim dd = MsgBox("This Voucher No Already Do You Want To Edit ? ", MsgBoxStyle.YesNo)
                     If dd = vbNo Then
+                        brarovo.Text = ""
                         vchno.Focus()
                     Else
                         ' Reuses the @vchno parameter added above for the same placeholder.
@@ -105,8 +107,9 @@ Public Class Payment
                         ' this mapping.
                         dated.Value = mydr(0)
                         ' A non-empty brarovo makes Save and Delete act on this stored voucher
-                        ' instead of a new one.
+                        ' instead of a new one, and its Tag keeps the party it was saved under.
                         brarovo.Text = mydr(2)
+                        brarovo.Tag = mydr(4)
                         cucode.Text = mydr(4)
                         partyname.Text = mydr(5)
                         amount.Text = FormatCurrency(mydr(6))
@@ -172,14 +175,16 @@ Public Class Payment
             myh.CommandText = "select * from drcr where vchno1=?"
             myh.Parameters.AddWithValue("@vchno1", vchno.Text)
             Dim mydr As OleDbDataReader = myh.ExecuteReader
-            mydr.Read()
-            dated.Value = mydr(0)
-            brarovo.Text = mydr(2)
-            cucode.Text = mydr(4)
-            partyname.Text = mydr(5)
-            amount.Text = FormatCurrency(mydr(6))
+            If mydr.Read() Then
+                dated.Value = mydr(0)
+                brarovo.Text = mydr(2)
+                brarovo.Tag = mydr(4)
+                cucode.Text = mydr(4)
+                partyname.Text = mydr(5)
+                amount.Text = FormatCurrency(mydr(6))
 
-            remark.Text = mydr(9)
+                remark.Text = mydr(9)
+            End If
 
             mydr.Close()
             partyname.Focus()
@@ -396,7 +401,7 @@ Public Class Payment
         mycon.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source= '" & mypath & "';Jet OLEDB:Database Password="
         mycon.Open()
         ' With no voucher loaded, nothing is deleted and the number is only refreshed. Otherwise
-        ' only rows matching both the party code and the loaded number are removed.
+        ' only rows matching both the party code and the number loaded are removed.
         If brarovo.Text = "" Then
             myh.CommandText = "select max(vchno1) from drcr"
             Dim mydr As OleDbDataReader = myh.ExecuteReader
@@ -412,12 +417,13 @@ Public Class Payment
             vchno.Text = vch + 1
         Else
             myh.CommandText = "delete from drcr where  cucode=? and vchno=?"
-            myh.Parameters.AddWithValue("@cucode", cucode.Text)
+            myh.Parameters.AddWithValue("@cucode", brarovo.Tag)
             myh.Parameters.AddWithValue("@vchno", brarovo.Text)
             myh.ExecuteNonQuery()
             ' OleDb binds ? placeholders by position, not by name. Leftover parameters here would
             ' shift every value in the insert that follows.
             myh.Parameters.Clear()
+            DashBoard.balcalculateclass(brarovo.Tag)
 
         End If
 
@@ -476,10 +482,11 @@ Public Class Payment
             vchno.Text = vch + 1
         Else
             myh.CommandText = "delete from drcr where  cucode=? and vchno=?"
-            myh.Parameters.AddWithValue("@cucode", cucode.Text)
+            myh.Parameters.AddWithValue("@cucode", brarovo.Tag)
             myh.Parameters.AddWithValue("@vchno", brarovo.Text)
             myh.ExecuteNonQuery()
             myh.Parameters.Clear()
+            DashBoard.balcalculateclass(brarovo.Tag)
 
         End If
 

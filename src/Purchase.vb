@@ -88,11 +88,13 @@ Public Class Purchase
                 ' ExecuteScalar returns Nothing when no row matches, and in Visual Basic Nothing
                 ' compares equal to "", so an unused number counts as new.
                 If ijivch = "" Then
+                    jatin.Text = ""
                     partyname.Focus()
                 Else
                     Dim kishoresir As Object
                     kishoresir = MsgBox("This Voucher No Already Do You Want To Edit ? ", MsgBoxStyle.YesNo)
                     If kishoresir = vbNo Then
+                        jatin.Text = ""
                         vchno.Focus()
                     Else
                         ' The parameter added above is still attached, so this query binds the
@@ -105,9 +107,11 @@ Public Class Purchase
                         ' particular, credit and remark, which assumes the table's columns are in
                         ' the order the insert in Button1_Click lists them.
                         dated.Value = drd.Item(0)
-                        ' A non-empty jatin marks the form as editing this voucher number. Save
-                        ' and Delete use it to find the row to remove.
+                        ' A non-empty jatin marks the form as editing this voucher number, and its
+                        ' Tag keeps the party it was saved under. Save and Delete use both to find
+                        ' the row to remove, whichever party is picked afterwards.
                         jatin.Text = drd.Item(2)
+                        jatin.Tag = drd.Item(4)
                         cucode.Text = drd.Item(4)
                         partyname.Text = drd.Item(5)
                         amount.Text = FormatCurrency(drd.Item(7))
@@ -169,13 +173,15 @@ Public Class Purchase
             cmmd.Parameters.AddWithValue("?", vchno.Text)
             Dim drd As OleDbDataReader
             drd = cmmd.ExecuteReader
-            drd.Read()
-            dated.Value = drd.Item(0)
-            jatin.Text = drd.Item(2)
-            cucode.Text = drd.Item(4)
-            partyname.Text = drd.Item(5)
-            amount.Text = FormatCurrency(drd.Item(7))
-            remark.Text = drd.Item(9)
+            If drd.Read() Then
+                dated.Value = drd.Item(0)
+                jatin.Text = drd.Item(2)
+                jatin.Tag = drd.Item(4)
+                cucode.Text = drd.Item(4)
+                partyname.Text = drd.Item(5)
+                amount.Text = FormatCurrency(drd.Item(7))
+                remark.Text = drd.Item(9)
+            End If
             drd.Close()
             partyname.Focus()
             locd.Close()
@@ -390,16 +396,17 @@ Public Class Purchase
             drd.Close()
             vchno.Text = iji11 + 1
         Else
-            ' Editing replaces rather than updates: the old row, matched by party code and the
-            ' voucher number held in jatin, is deleted, and the insert below writes the new
-            ' values.
+            ' Editing replaces rather than updates: the old row, matched by the party code and the
+            ' voucher number it was loaded with (jatin's Tag and text), is deleted, its party's
+            ' balances are recalculated without it, and the insert below writes the new values.
             cmmd.CommandText = "delete from drcr where  cucode=? and vchno=?"
-            cmmd.Parameters.AddWithValue("?", cucode.Text)
+            cmmd.Parameters.AddWithValue("?", jatin.Tag)
             cmmd.Parameters.AddWithValue("?", jatin.Text)
             cmmd.ExecuteNonQuery()
             ' The command object is reused and OLE DB binds "?" by position, so old parameters
             ' must be cleared or the insert would bind the wrong values.
             cmmd.Parameters.Clear()
+            DashBoard.balcalculateclass(jatin.Tag)
         End If
         ' Debit and balance are written as 0 and the amount goes to credit. The voucher number is
         ' written to both vchno and vchno1, and vchno1 is the column the max queries read.
@@ -472,10 +479,11 @@ Public Class Purchase
             vchno.Text = iji11 + 1
         Else
             cmmd.CommandText = "delete from drcr where  cucode=? and vchno=?"
-            cmmd.Parameters.AddWithValue("?", cucode.Text)
+            cmmd.Parameters.AddWithValue("?", jatin.Tag)
             cmmd.Parameters.AddWithValue("?", jatin.Text)
             cmmd.ExecuteNonQuery()
             cmmd.Parameters.Clear()
+            DashBoard.balcalculateclass(jatin.Tag)
         End If
         cmmd.CommandText = "select max(vchno1) from drcr"
         Dim drd2 As OleDbDataReader

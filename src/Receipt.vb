@@ -95,11 +95,13 @@ Public Class Receipt
                 ' equal to "", so this branch covers both "no row" and an empty value.
                 Dim checkno As String = cmd.ExecuteScalar
                 If checkno = "" Then
+                    brarovo.Text = ""
                     partyname.Focus()
                 Else
                     Dim a As Object = MsgBox("This Voucher No Already Do You Want To Edit ? ", MsgBoxStyle.YesNo, )
 
                     If a = vbNo Then
+                        brarovo.Text = ""
                         vchno.Focus()
                     Else
                         ' This reuses the vchno parameter already added above for the same
@@ -111,8 +113,10 @@ Public Class Receipt
                         ' in Button1_Click: 0 dated, 2 vchno, 4 cucode, 5 particular, 7 credit, 9
                         ' remark.
                         dated.Value = reader.Item(0)
-                        ' Setting brarovo puts the form into edit mode for Save and Delete.
+                        ' Setting brarovo puts the form into edit mode for Save and Delete, and
+                        ' its Tag keeps the party the voucher was saved under.
                         brarovo.Text = reader.Item(2)
+                        brarovo.Tag = reader.Item(4)
                         cucode.Text = reader.Item(4)
                         partyname.Text = reader.Item(5)
                         amount.Text = FormatCurrency(reader.Item(7))
@@ -182,14 +186,16 @@ Public Class Receipt
             cmd.CommandText = "select * from drcr where vchno=?"
             cmd.Parameters.AddWithValue("?", vchno.Text)
             Dim reader As OleDbDataReader = cmd.ExecuteReader
-            reader.Read()
+            If reader.Read() Then
 
-            dated.Value = reader.Item(0)
-            brarovo.Text = reader.Item(2)
-            cucode.Text = reader.Item(4)
-            partyname.Text = reader.Item(5)
-            amount.Text = FormatCurrency(reader.Item(7))
-            remark.Text = reader.Item(9)
+                dated.Value = reader.Item(0)
+                brarovo.Text = reader.Item(2)
+                brarovo.Tag = reader.Item(4)
+                cucode.Text = reader.Item(4)
+                partyname.Text = reader.Item(5)
+                amount.Text = FormatCurrency(reader.Item(7))
+                remark.Text = reader.Item(9)
+            End If
             reader.Close()
             partyname.Focus()
 
@@ -521,12 +527,14 @@ Public Class Receipt
             vchno.Text = autono + 1
         Else
             ' Edit mode: the stored row is removed by the original voucher number kept in
-            ' brarovo, matched together with the party code currently shown. The insert below
-            ' then writes the edited values.
+            ' brarovo, matched together with the party code it was loaded with (brarovo's Tag),
+            ' and that party is recalculated without it. The insert below then writes the edited
+            ' values.
             cmd.CommandText = "delete from drcr where  cucode=? and vchno=?"
-            cmd.Parameters.AddWithValue("?", cucode.Text)
+            cmd.Parameters.AddWithValue("?", brarovo.Tag)
             cmd.Parameters.AddWithValue("?", brarovo.Text)
             cmd.ExecuteNonQuery()
+            DashBoard.balcalculateclass(brarovo.Tag)
         End If
 
         cmd.Parameters.Clear()
@@ -610,11 +618,12 @@ Public Class Receipt
             vchno.Text = autono + 1
         Else
             ' This removes the loaded voucher by the original number in brarovo and the party
-            ' code shown.
+            ' code it was loaded with, and recalculates that party.
             cmd.CommandText = "delete from drcr where  cucode=? and vchno=?"
-            cmd.Parameters.AddWithValue("?", cucode.Text)
+            cmd.Parameters.AddWithValue("?", brarovo.Tag)
             cmd.Parameters.AddWithValue("?", brarovo.Text)
             cmd.ExecuteNonQuery()
+            DashBoard.balcalculateclass(brarovo.Tag)
         End If
 
         cmd.Parameters.Clear()

@@ -85,11 +85,13 @@ Public Class Sale
                 ' ExecuteScalar returns Nothing when no row matches, and Nothing compares equal to
                 ' "". So an unused number goes on to new-entry input.
                 If vchno1 = "" Then
+                    brarovo.Text = ""
                     partyname.Focus()
                 Else
                     Dim msgboxresult As Object
                     msgboxresult = MsgBox("This Voucher No Already Do You Want To Edit ? ", MsgBoxStyle.YesNo)
                     If msgboxresult = MsgBoxResult.No Then
+                        brarovo.Text = ""
                         vchno.Focus()
                     Else
                         cmd2.CommandText = "select * from drcr where vchno=?"
@@ -99,8 +101,9 @@ Public Class Sale
                         ' particular, 6 debit, 9 remark.
                         dated.Value = rd2.Item(0)
                         ' Setting brarovo switches Save and Delete into edit mode for this
-                        ' voucher.
+                        ' voucher, and its Tag keeps the party the voucher was saved under.
                         brarovo.Text = rd2.Item(2)
+                        brarovo.Tag = rd2.Item(4)
                         cucode.Text = rd2.Item(4)
                         partyname.Text = rd2.Item(5)
                         amount.Text = FormatCurrency(rd2.Item(6))
@@ -164,13 +167,15 @@ Public Class Sale
             cmd2.CommandText = "select * from drcr where vchno=?"
             cmd2.Parameters.AddWithValue("?", vchno.Text)
             rd2 = cmd2.ExecuteReader
-            rd2.Read()
-            dated.Value = rd2.Item(0)
-            brarovo.Text = rd2.Item(2)
-            cucode.Text = rd2.Item(4)
-            partyname.Text = rd2.Item(5)
-            amount.Text = FormatCurrency(rd2.Item(6))
-            remark.Text = rd2.Item(9)
+            If rd2.Read() Then
+                dated.Value = rd2.Item(0)
+                brarovo.Text = rd2.Item(2)
+                brarovo.Tag = rd2.Item(4)
+                cucode.Text = rd2.Item(4)
+                partyname.Text = rd2.Item(5)
+                amount.Text = FormatCurrency(rd2.Item(6))
+                remark.Text = rd2.Item(9)
+            End If
             rd2.Close()
             partyname.Focus()
             cn2.Close()
@@ -491,12 +496,14 @@ Public Class Sale
                 rd2.Close()
                 vchno.Text = vchno1 + 1
             Else
-                ' The row to replace is matched on the party code now in cucode and the voucher
-                ' number that was loaded. If either has changed since loading, no row matches.
+                ' The row to replace is matched on the party code and the voucher number that
+                ' were loaded, whichever party is picked now, and that party is recalculated
+                ' without it.
                 cmd2.CommandText = "delete from drcr where  cucode=? and vchno=?"
-                cmd2.Parameters.AddWithValue("?", cucode.Text)
+                cmd2.Parameters.AddWithValue("?", brarovo.Tag)
                 cmd2.Parameters.AddWithValue("?", brarovo.Text)
                 cmd2.ExecuteNonQuery()
+                DashBoard.balcalculateclass(brarovo.Tag)
             End If
             ' OLE DB parameters are positional. The two delete parameters must be cleared, or they
             ' would fill the first two insert placeholders.
@@ -578,10 +585,11 @@ Public Class Sale
                 vchno.Text = vchno1 + 1
             Else
                 cmd2.CommandText = "delete from drcr where  cucode=? and vchno=?"
-                cmd2.Parameters.AddWithValue("?", cucode.Text)
+                cmd2.Parameters.AddWithValue("?", brarovo.Tag)
                 cmd2.Parameters.AddWithValue("?", brarovo.Text)
                 cmd2.ExecuteNonQuery()
                 cmd2.Parameters.Clear()
+                DashBoard.balcalculateclass(brarovo.Tag)
             End If
 
             cmd2.CommandText = "select max(vchno1) from drcr"

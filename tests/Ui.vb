@@ -68,7 +68,7 @@ Module Ui
                 For Each box As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
                     messages.Add(box.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) CStr(f.GetValue(box))).First())
                     Dim buttons = box.Controls.OfType(Of Button)
-                    If buttons.Any(Function(b) b.DialogResult = reply) Then buttons = buttons.Where(Function(b) b.DialogResult = reply)
+                    If buttons.Any(Function(b) b.Text = reply.ToString()) Then buttons = buttons.Where(Function(b) b.Text = reply.ToString())
                     buttons.First().PerformClick()
                 Next
             End Sub

@@ -76,6 +76,52 @@ Public Class VoucherTests
             End Sub)
     End Sub
 
+    ' A voucher loaded, another party picked, then Save And Edit or Delete.
+    Private Shared Sub MoveTo(form As Form, number As String, party As String, button As String)
+        Load(form, number)
+        Field(form, "partyname").Text = ""
+        Type(Field(form, "partyname"), party)
+        Press(Field(form, "partyname"), Keys.Enter)
+        Answer(DialogResult.Yes, Sub() CType(Field(form, button), Button).PerformClick())
+    End Sub
+
+    <Theory, MemberData(NameOf(Vouchers))>
+    Public Sub VoucherLoadedAndGivenAnotherPartyIsMovedOrDeletedFromTheFirst(name As String, debit As Boolean)
+        Run(Sub()
+                AddParty("Ravi Traders", "1000", Jan15)
+                AddParty("Mohan Stores", "0", Jan15)
+                Dim form = OpenVoucher(name)
+                SaveVoucher(form, "Ravi", "1500", Dec1)
+                SaveVoucher(form, "Ravi", "700", Dec1.AddDays(1))
+                MoveTo(form, "1", "Mohan", "Button1")
+                MoveTo(form, "2", "Mohan", "Button2")
+                Assert.Equal(Money(1000), FormatCurrency(Query("select balance from ledgerdetail where cucode='1'")))
+                ClickParty("Ravi Traders")
+                Assert.Equal({"0"}, Column(Forms.DashBoard.temp1, "VchNo"))
+                ClickParty("Mohan Stores")
+                Assert.Equal({"0", "1"}, Column(Forms.DashBoard.temp1, "VchNo"))
+            End Sub)
+    End Sub
+
+    <Theory, MemberData(NameOf(Vouchers))>
+    Public Sub NumberNotLoadedAfterAnEditSavesANewVoucher(name As String, debit As Boolean)
+        Run(Sub()
+                AddParty("Ravi Traders", "1000", Jan15)
+                Dim form = OpenVoucher(name)
+                SaveVoucher(form, "Ravi", "1500", Dec1)
+                Load(form, "1")
+                Field(form, "vchno").Text = "9"
+                Press(Field(form, "vchno"), Keys.Enter)
+                Answer(DialogResult.Yes, Sub() CType(Field(form, "Button1"), Button).PerformClick())
+                Load(form, "1")
+                Field(form, "vchno").Text = "2"
+                Answer(DialogResult.No, Sub() Press(Field(form, "vchno"), Keys.Enter))
+                Answer(DialogResult.Yes, Sub() CType(Field(form, "Button1"), Button).PerformClick())
+                Assert.Equal({"0", "1", "2", "3"}, Column(Forms.DashBoard.temp1, "VchNo"))
+                Assert.Equal(Entries(debit, 1500, 1500, 1500), Ledger())
+            End Sub)
+    End Sub
+
     <Theory>
     <InlineData("Purchase")>
     <InlineData("Sale")>
