@@ -93,6 +93,7 @@ Partial Public Class DashBoard
         vCmd.CommandText = "select * from drcr where cucode=?  order by dated1  "
         vCmd.Parameters.AddWithValue("@cucode", cucode24)
         vDbReader = vCmd.ExecuteReader
+        Balance.Text = FormatCurrency(0)
         While vDbReader.Read()
             Dim newro As DataRow = dt.NewRow
 
@@ -102,7 +103,7 @@ Partial Public Class DashBoard
             newro("Credit") = FormatCurrency(vDbReader(7))
             newro("Balance") = FormatCurrency(vDbReader(8))
             ' Overwritten on every row, so the label ends up showing the balance of the latest
-            ' entry by date; with no entries it keeps whatever it showed before.
+            ' entry by date; with no entries it shows zero.
             Balance.Text = FormatCurrency(vDbReader(8))
             newro("VchNo") = vDbReader(2)
             newro("VChType") = vDbReader(3)
@@ -216,6 +217,7 @@ Partial Public Class DashBoard
     ''' that party's code.
     ''' </summary>
     Private Sub temp_KeyDown(sender As Object, e As KeyEventArgs) Handles temp.KeyDown
+        If e.KeyCode = Keys.Enter And temp.SelectedRows.Count = 0 Then Exit Sub
         If e.KeyCode = Keys.Enter Then
 
             ' The first cell of the selected row is passed as the party code; recalculation runs

@@ -36,8 +36,9 @@ Partial Public Class DashBoard
 
             Dim cucode1 As String
 
-            ' A row must be selected, because SelectedRows(0) throws when none is. Cell 0 of that
-            ' row is the key bound to the query parameter below.
+            ' With no row selected there is no party to export. Cell 0 of the selected row is the
+            ' key bound to the query parameter below.
+            If temp.SelectedRows.Count = 0 Then Exit Sub
             cucode1 = temp.SelectedRows(0).Cells(0).Value
 
             Dim strpath As String

@@ -35,9 +35,8 @@ Partial Public Class DashBoard
         sheet = CType(book.Worksheets("Sheet1"), Excel.Worksheet)
         Dim excel_r As Object
         Dim res As String
-        ' Requires at least one selected row in temp. With none, SelectedRows(0) throws after
-        ' Excel has already been opened and left visible.
-        res = temp.SelectedRows(0).Cells(0).Value
+        ' The selected row of temp, where there is one; the export does not depend on it.
+        If temp.SelectedRows.Count > 0 Then res = temp.SelectedRows(0).Cells(0).Value
 
         Dim cn As New OleDb.OleDbConnection
         Dim cm As New OleDb.OleDbCommand

@@ -10,9 +10,8 @@ Partial Public Class DashBoard
     ''' </summary>
     Private Sub Button14_Click(sender As Object, e As EventArgs) Handles Button14.Click
 
-        ' This throws if no row is selected in temp, and it does so before the connection or Excel
-        ' is opened.
-        Dim bnkcd As String = temp.SelectedRows(0).Cells(0).Value
+        ' The selected row of temp, where there is one; the day book does not depend on it.
+        Dim bnkcd As String = If(temp.SelectedRows.Count = 0, "", temp.SelectedRows(0).Cells(0).Value)
         Dim datacodeall As String = Application.StartupPath & "\data.mdb"
 
         Dim cn5 As OleDbConnection = New OleDbConnection

@@ -66,6 +66,9 @@ Public Class DashBoardTests
                 Assert.Equal({"Openning", "Receipt", "Sale"}, Column(dash.temp1, "VChType"))
                 Assert.Equal({Money(1000), Money(700), Money(1200)}, Column(dash.temp1, "Balance"))
                 Assert.Equal(Money(1200), dash.Balance.Text)
+                Answer(DialogResult.Yes, Sub() CType(Field(OpenVoucher("Purchase"), "Button2"), Button).PerformClick())
+                Assert.Empty(Column(dash.temp1, "Balance"))
+                Assert.Equal(Money(0), dash.Balance.Text)
             End Sub)
     End Sub
 
@@ -120,6 +123,22 @@ Public Class DashBoardTests
                 SelectParty("Ravi Traders")
                 Assert.Equal({"Daybook,,,,,,", "Date,Party Name,Debit,Credit,VchNo,VChType,Remark", Row(CStr(Feb1), "Ravi Traders", Money(500), Money(0), "1", "Sale", "")},
                              Book(Sub() dash.Button14.PerformClick()))
+            End Sub)
+    End Sub
+
+    ' A search that finds no party leaves no row selected: Enter does nothing, the party and day
+    ' book exports write all they hold, and the ledger export, with no party, writes nothing.
+    <Fact>
+    Public Sub WithNoPartyRowSelectedEnterAndTheExportsStillWork()
+        Run(Sub()
+                Dim dash = DayBook(Feb1, Feb1)
+                Type(dash.search2, "zzz")
+                Assert.Empty(dash.temp.SelectedRows)
+                Press(dash.temp, Keys.Enter)
+                Assert.Equal(4, Book(Sub() Answer(DialogResult.Yes, Sub() dash.Button13.PerformClick())).Length)
+                Assert.Equal(3, Book(Sub() dash.Button14.PerformClick()).Length)
+                Answer(DialogResult.Yes, Sub() dash.Button15.PerformClick())
+                Assert.Single(Directory.GetFiles(Folder, "Book*.csv"))
             End Sub)
     End Sub
 
