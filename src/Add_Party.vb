@@ -688,7 +688,8 @@ Public Class Add_Party
 
 
         ' This runs on every key release in the code box, so each keystroke queries the table. A
-        ' match switches the form into edit mode by setting brarovo.
+        ' match switches the form into edit mode by setting brarovo, and a code that matches no
+        ' party switches it back to new-party mode.
         cmd1.CommandText = "select * from ledgerdetail where cucode =?"
         cmd1.Parameters.AddWithValue("?", cucode.Text)
 
@@ -707,6 +708,8 @@ Public Class Add_Party
             email.Text = dr(3)
             address.Text = dr(4)
             remark.Text = dr(5)
+        Else
+            brarovo.Text = ""
         End If
 
         dr.Close()

@@ -76,6 +76,10 @@ Public Class AddPartyTests
                 AddParty("Mohan Stores", "200", Jan15)
                 SaveVoucher(OpenVoucher("Sale"), "Ravi", "500", Jan15)
                 Forms.DashBoard.Button1.PerformClick()
+                Type(Forms.Add_Party.cucode, "12")
+                Answer(DialogResult.Yes, Sub() Forms.Add_Party.Button2.PerformClick())
+                Assert.Equal({"Ravi Traders", "Mohan Stores"}, Column(Forms.DashBoard.temp, "Party Name"))
+                Forms.DashBoard.Button1.PerformClick()
                 Dim form = Forms.Add_Party
                 Type(form.cucode, "1")
                 Answer(DialogResult.Yes, Sub() form.Button2.PerformClick())
