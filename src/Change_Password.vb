@@ -3,6 +3,11 @@ Imports System.Data.OleDb
 Public Class Change_Password
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        If password1.Text = "" Then
+            MsgBox("Not Valid")
+            password1.Focus()
+            Exit Sub
+        End If
 
         Dim f = MsgBox("Do You Want To Save New Password ? ", vbYesNo)
         If f = vbNo Then

@@ -147,6 +147,8 @@ Public Class DashBoardTests
         Run(Sub()
                 Forms.DashBoard.Button7.PerformClick()
                 Dim form = Forms.Change_Password
+                Assert.Equal({"Not Valid"}, Answer(DialogResult.Yes, Sub() form.Button1.PerformClick()))
+                Assert.Equal("admin", Query("select password1 from userpass where username='admin'"))
                 form.password1.Text = "s3cret"
                 Answer(DialogResult.Yes, Sub() form.Button1.PerformClick())
                 Assert.Equal("s3cret", Query("select password1 from userpass where username='admin'"))
