@@ -187,7 +187,6 @@ Public Class Receipt
             cmd.Parameters.AddWithValue("?", vchno.Text)
             Dim reader As OleDbDataReader = cmd.ExecuteReader
             If reader.Read() Then
-
                 dated.Value = reader.Item(0)
                 brarovo.Text = reader.Item(2)
                 brarovo.Tag = reader.Item(4)

@@ -497,8 +497,8 @@ Public Class Sale
                 vchno.Text = vchno1 + 1
             Else
                 ' The row to replace is matched on the party code and the voucher number that
-                ' were loaded, whichever party is picked now, and that party is recalculated
-                ' without it.
+                ' were loaded, whichever party is picked now, and the loaded party is then
+                ' recalculated without it.
                 cmd2.CommandText = "delete from drcr where  cucode=? and vchno=?"
                 cmd2.Parameters.AddWithValue("?", brarovo.Tag)
                 cmd2.Parameters.AddWithValue("?", brarovo.Text)
