@@ -137,15 +137,15 @@ Partial Public Class DashBoard
         vCmd.CommandText = "select * from drcr where cucode=? order by dated1"
         vCmd.Parameters.AddWithValue("@cucode", cucode23)
         Dim rdr22 As OleDbDataReader = vCmd.ExecuteReader
-        Dim tot3, icreate, idebit As Decimal
+        Dim tot3, idebit, icredit As Decimal
         While rdr22.Read
-            icreate = rdr22(6)
-            idebit = rdr22(7)
+            idebit = rdr22(6)
+            icredit = rdr22(7)
 
 
             ' Column 6 (shown as Debit) adds and column 7 (shown as Credit) subtracts: entries of
             ' 100/0 then 0/30 store 100 and then 70.
-            tot3 = tot3 + icreate - idebit
+            tot3 = tot3 + idebit - icredit
 
             ' Entries are matched back by party, date and voucher number, so that combination has
             ' to single out one drcr row for each entry to keep its own running total.
