@@ -69,7 +69,7 @@ Partial Public Class DashBoard
     ''' Fills the entry grid for one party; the balances shown come from the stored column, so
     ''' balcalculateclass has to run first for them to be current.
     ''' </summary>
-    Public Sub drcrgridclass(ByVal cucode24 As String)
+    Public Sub drcrgridclass(ByVal cucode As String)
 
 
         Dim vFilePath As String = Application.StartupPath & "\data.mdb"
@@ -91,7 +91,7 @@ Partial Public Class DashBoard
         dt.Columns.Add(New DataColumn("VChType", typrString))
         dt.Columns.Add(New DataColumn("Remark", typrString))
         vCmd.CommandText = "select * from drcr where cucode=?  order by dated1  "
-        vCmd.Parameters.AddWithValue("@cucode", cucode24)
+        vCmd.Parameters.AddWithValue("@cucode", cucode)
         vDbReader = vCmd.ExecuteReader
         Balance.Text = FormatCurrency(0)
         While vDbReader.Read()
@@ -122,7 +122,7 @@ Partial Public Class DashBoard
     ''' Recomputes every running balance of one party from scratch and writes the final figure to
     ''' ledgerdetail, so stored balances always follow the current entries.
     ''' </summary>
-    Public Sub balcalculateclass(ByVal cucode23 As String)
+    Public Sub balcalculateclass(ByVal cucode As String)
         Dim vFilePath As String = Application.StartupPath & "\data.mdb"
         Dim vDbConn = New OleDbConnection
         Dim vCmd As New OleDbCommand
@@ -135,7 +135,7 @@ Partial Public Class DashBoard
         ' The running total depends on reading entries in date order; changing the ORDER BY
         ' changes every stored balance.
         vCmd.CommandText = "select * from drcr where cucode=? order by dated1"
-        vCmd.Parameters.AddWithValue("@cucode", cucode23)
+        vCmd.Parameters.AddWithValue("@cucode", cucode)
         Dim rdr22 As OleDbDataReader = vCmd.ExecuteReader
         Dim tot3, idebit, icredit As Decimal
         While rdr22.Read
@@ -154,7 +154,7 @@ Partial Public Class DashBoard
             ' OleDb binds "?" markers by position, not by name, so these Add calls must stay in
             ' the same order as the markers in the SQL.
             vCmd2.Parameters.AddWithValue("@balance", tot3)
-            vCmd2.Parameters.AddWithValue("@cucode", cucode23)
+            vCmd2.Parameters.AddWithValue("@cucode", cucode)
             vCmd2.Parameters.AddWithValue("@dated", rdr22(0))
             vCmd2.Parameters.AddWithValue("@vchno", rdr22(2))
             vCmd2.ExecuteNonQuery()
@@ -165,7 +165,7 @@ Partial Public Class DashBoard
         vCmd.CommandText = "update ledgerdetail set balance=? where cucode=?"
         vCmd.Parameters.Clear()
         vCmd.Parameters.AddWithValue("@balance", tot3)
-        vCmd.Parameters.AddWithValue("@cucode", cucode23)
+        vCmd.Parameters.AddWithValue("@cucode", cucode)
         vCmd.ExecuteNonQuery()
         vDbConn.Close()
     End Sub
