@@ -3,13 +3,10 @@ Partial Public Class DashBoard
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Unqualified names resolve because these are core library types; Type.GetType returns Nothing
-    ''' for a name it cannot find.
+    ''' The unqualified name resolves because it is a core library type; Type.GetType returns
+    ''' Nothing for a name it cannot find.
     ''' </summary>
-    Dim typrInt32 As Type = Type.GetType("System.Int32")
     Dim typrString As Type = Type.GetType("System.String")
-    Dim typrd As Type = Type.GetType("System.Decimal")
-    Dim typrbool As Type = Type.GetType("System.Boolean")
 
     ''' <summary>
     ''' Every control field is Nothing until InitializeComponent runs.

@@ -1,16 +1,13 @@
 Imports System.Data.OleDb
 
 Public Class Purchase
-    Dim typrInt32, typrString, typrd, typrbool As Type
+    Dim typrString As Type
     ''' <summary>
-    ''' The type fields are set before InitializeComponent, and typrString gives the column type of
-    ''' the party search table.
+    ''' typrString is set before InitializeComponent and gives the column type of the party search
+    ''' table.
     ''' </summary>
     Public Sub New()
-        typrInt32 = Type.GetType("System.Int32")
         typrString = Type.GetType("System.String")
-        typrd = Type.GetType("System.Decimal")
-        typrbool = Type.GetType("System.Boolean")
         ' This call is required by the designer.
         InitializeComponent()
     End Sub

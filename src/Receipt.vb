@@ -6,10 +6,7 @@ Imports System.Drawing.Printing
 Imports System.Drawing
 
 Public Class Receipt
-    Dim typrInt32 As Type = System.Type.GetType("System.Int32")
     Dim typrString As Type = System.Type.GetType("System.String")
-    Dim typrd As Type = System.Type.GetType("System.Decimal")
-    Dim typrbool As Type = System.Type.GetType("System.Boolean")
     Private Sub Receipt_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         brarovo.Text = ""
         ' This replaces the designer's fixed date with today's date on each load.

@@ -1,9 +1,6 @@
 Imports System.Data.OleDb
 Public Class Sale
-    Dim typrInt32 As Type = Type.GetType("System.Int32")
     Dim typrString As Type = Type.GetType("System.String")
-    Dim typrd As Type = Type.GetType("System.Decimal")
-    Dim typrbool As Type = Type.GetType("System.Boolean")
     Private Sub Sale_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         brarovo.Text = ""
         dated.Value = Date.Today
