@@ -50,7 +50,6 @@ Partial Public Class DashBoard
     mycommand1.Parameters.Clear()
 
     Dim td As New DataTable()
-    Dim ltrlsr As Long = 0
     td.Columns.Add(New DataColumn("Date", typrString))
     td.Columns.Add(New DataColumn("Party Name", typrString))
     td.Columns.Add(New DataColumn("Debit", typrString))

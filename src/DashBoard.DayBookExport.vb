@@ -10,13 +10,9 @@ Partial Public Class DashBoard
     ''' </summary>
     Private Sub Button14_Click(sender As Object, e As EventArgs) Handles Button14.Click
 
-        ' The selected row of temp, where there is one; the day book does not depend on it.
-        Dim bnkcd As String = If(temp.SelectedRows.Count = 0, "", temp.SelectedRows(0).Cells(0).Value)
         Dim datacodeall As String = Application.StartupPath & "\data.mdb"
 
         Dim cn5 As OleDbConnection = New OleDbConnection
-        Dim cmdmain5 As OleDbCommand = New OleDbCommand
-        cmdmain5.Connection = cn5
         Dim cmdmain9 As OleDbCommand = New OleDbCommand
         cmdmain9.Connection = cn5
         ' The database is data.mdb in the executable's folder. The Jet 4.0 provider has no 64-bit
@@ -25,10 +21,6 @@ Partial Public Class DashBoard
         cn5.Open()
 
         Dim dr5 As OleDbDataReader
-        Dim d1 As DateTime = dated.Value
-
-        Dim d2 As DateTime = dated1.Value
-        Dim d11 As DateTime
         'Opens the excel
         Dim ObjExcel As Excel.Application = CreateObject("Excel.Application")
         Dim MyWorkbooks As Excel.Workbook
@@ -46,8 +38,6 @@ Partial Public Class DashBoard
         Dim cval As Object 'Cell Value
 
         Dim cnti As Long = 0
-
-        Dim cntj As Long = 0
 
         ' Excel rows are 1-based, so the counter starts at 1 for the title. It is then bumped once
         ' for the header row and once per record.

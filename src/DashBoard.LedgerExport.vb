@@ -84,13 +84,10 @@ Partial Public Class DashBoard
             Dim rng
 
 
-            Dim cucode As String = temp.SelectedRows(0).Cells(0).Value
-
             ' row follows Excel's 1-based row numbers and is incremented before each write. The
             ' title lands in row 1, the headers in row 2, and the nth record in row n + 2; for
             ' example, the 5th record goes to row 7.
             Dim row As Int64 = 0
-            Dim col As Int64 = 0
 
             row = row + 1
             Dim cell As String = "A" & row

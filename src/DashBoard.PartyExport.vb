@@ -34,15 +34,11 @@ Partial Public Class DashBoard
         ' names its default sheet differently, this lookup fails.
         sheet = CType(book.Worksheets("Sheet1"), Excel.Worksheet)
         Dim excel_r As Object
-        Dim res As String
-        ' The selected row of temp, where there is one; the export does not depend on it.
-        If temp.SelectedRows.Count > 0 Then res = temp.SelectedRows(0).Cells(0).Value
 
         Dim cn As New OleDb.OleDbConnection
         Dim cm As New OleDb.OleDbCommand
         cm.Connection = cn
         Dim strAccessConn As String
-        Dim strAccessSelect As String
         Dim strDb As String, strFolder As String
         strFolder = Application.StartupPath()
         ' The database file is expected in the folder the executable starts from.
@@ -56,7 +52,6 @@ Partial Public Class DashBoard
         Dim dr As OleDb.OleDbDataReader
 
         Dim e_r As Long = 0
-        Dim er As Long = 0
 
         Dim kk As String
 

@@ -24,7 +24,6 @@ Partial Public Class DashBoard
         vDbConn.Open()
         Dim vDbReader As OleDbDataReader
         Dim dt As New DataTable()
-        Dim cont As Long = 0
         dt.Columns.Add(New DataColumn("ID", typrString))
         dt.Columns.Add(New DataColumn("Party Name", typrString))
         dt.Columns.Add(New DataColumn("ContactNo", typrString))
@@ -80,7 +79,6 @@ Partial Public Class DashBoard
         vDbConn.Open()
         Dim vDbReader As OleDbDataReader
         Dim dt As New DataTable()
-        Dim cont As Long = 0
         dt.Columns.Add(New DataColumn("Date", typrString))
         dt.Columns.Add(New DataColumn("Party Name", typrString))
         dt.Columns.Add(New DataColumn("Debit", typrString))
@@ -234,18 +232,8 @@ Partial Public Class DashBoard
 
                     Case Keys.Return
 
-                        Dim vFilePath As String = Application.StartupPath & "\data.mdb"
-                        Dim vDbConn = New OleDbConnection
-                        Dim vCmd As New OleDbCommand
-                        vCmd.Connection = vDbConn
-                        Dim vCmd2 As New OleDbCommand
-                        vCmd2.Connection = vDbConn
-                        vDbConn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source= '" & vFilePath & "';Jet OLEDB:Database Password="
-                        vDbConn.Open()
-
                         Dim str2 As String
                         str2 = temp.SelectedRows.Item(0).Cells(0).Value
-                        vDbConn.Close()
                         Add_Party.Show()
                         Add_Party.cucode.Text = str2
                         Add_Party.cucode.Focus()
@@ -300,7 +288,6 @@ Partial Public Class DashBoard
     Private Sub search2_KeyDown(sender As Object, e As KeyEventArgs) Handles search2.KeyDown
 
         Try
-            Dim b As Boolean = False
             Select Case e.KeyCode
 
                 Case Keys.Down
@@ -333,7 +320,6 @@ Partial Public Class DashBoard
         vDbConn.Open()
         Dim vDbReader As OleDbDataReader
         Dim dt As New DataTable()
-        Dim cont As Long = 0
         dt.Columns.Add(New DataColumn("ID", typrString))
         dt.Columns.Add(New DataColumn("Party Name", typrString))
         dt.Columns.Add(New DataColumn("ContactNo", typrString))
