@@ -24,15 +24,15 @@ Partial Public Class DashBoard
             temp.Focus()
             Exit Sub
         End If
-        Dim app As Excel.Application = CType(CreateObject("Excel.Application"), Excel.Application)
+        Dim app As Excel.Application = CreateObject("Excel.Application")
         Dim book As Excel.Workbook = app.Workbooks.Add
         ' Excel is shown before filling, so the user watches rows appear. The instance is never
         ' closed here and stays with the user.
         app.Visible = True
-        Dim sheet As Excel.Worksheet = CType(book.ActiveSheet, Excel.Worksheet)
+        Dim sheet As Excel.Worksheet = book.ActiveSheet
         ' Looks the sheet up by the name "Sheet1", which must exist in the new workbook. If Excel
         ' names its default sheet differently, this lookup fails.
-        sheet = CType(book.Worksheets("Sheet1"), Excel.Worksheet)
+        sheet = book.Worksheets("Sheet1")
         Dim excel_r As Object
 
         Dim cn As New OleDb.OleDbConnection
@@ -58,7 +58,7 @@ Partial Public Class DashBoard
         e_r = e_r + 1
 
 
-        kk = "A" & CStr(e_r)
+        kk = "A" & e_r
         excel_r = sheet(kk)
         excel_r.Font.Size = "14"
         excel_r.Font.Bold = True
@@ -76,7 +76,7 @@ Partial Public Class DashBoard
 
 
 
-        kk = "A" & CStr(e_r)
+        kk = "A" & e_r
         excel_r = sheet(kk)
         excel_r.Font.Size = "12"
         excel_r.Font.Bold = True
@@ -90,7 +90,7 @@ Partial Public Class DashBoard
         excel_r.Value = "ID"
 
 
-        kk = "B" & CStr(e_r)
+        kk = "B" & e_r
         excel_r = sheet(kk)
         excel_r.Font.Size = "12"
         excel_r.Font.Bold = True
@@ -104,7 +104,7 @@ Partial Public Class DashBoard
         excel_r.Value = "Name"
 
 
-        kk = "C" & CStr(e_r)
+        kk = "C" & e_r
         excel_r = sheet(kk)
         excel_r.Font.Size = "12"
         excel_r.Font.Bold = True
@@ -117,7 +117,7 @@ Partial Public Class DashBoard
         excel_r.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
         excel_r.Value = "Balance"
 
-        kk = "D" & CStr(e_r)
+        kk = "D" & e_r
         excel_r = sheet(kk)
         excel_r.Font.Size = "12"
         excel_r.Font.Bold = True
@@ -140,7 +140,7 @@ Partial Public Class DashBoard
 
         Do While dr.Read
 
-            kk = "A" & CStr(e_r)
+            kk = "A" & e_r
             excel_r = sheet(kk)
             excel_r.Font.Size = "10"
             excel_r.Font.color = System.Drawing.Color.Black
@@ -153,7 +153,7 @@ Partial Public Class DashBoard
             excel_r.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
             excel_r.Value = dr(0)
 
-            kk = "B" & CStr(e_r)
+            kk = "B" & e_r
             excel_r = sheet(kk)
             excel_r.Font.Size = "10"
             excel_r.Font.color = System.Drawing.Color.Black
@@ -164,7 +164,7 @@ Partial Public Class DashBoard
             excel_r.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
             excel_r.Value = dr(1)
 
-            kk = "C" & CStr(e_r)
+            kk = "C" & e_r
             excel_r = sheet(kk)
             excel_r.Font.Size = "10"
             excel_r.Font.color = System.Drawing.Color.Black
@@ -178,7 +178,7 @@ Partial Public Class DashBoard
             ' not numbers Excel can sum.
             excel_r.Value = FormatCurrency(dr(7))
 
-            kk = "D" & CStr(e_r)
+            kk = "D" & e_r
             excel_r = sheet(kk)
             excel_r.Font.Size = "10"
             excel_r.Font.color = System.Drawing.Color.Black

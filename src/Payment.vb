@@ -501,8 +501,8 @@ Public Class Payment
         ' The amount is sent as the displayed text, which after Enter or Tab is the FormatCurrency
         ' form.
         myh.Parameters.AddWithValue("@debit", amount.Text)
-        myh.Parameters.AddWithValue("@credit", CStr(0))
-        myh.Parameters.AddWithValue("@balance", CStr(0))
+        myh.Parameters.AddWithValue("@credit", "0")
+        myh.Parameters.AddWithValue("@balance", "0")
         myh.Parameters.AddWithValue("@remark", remark.Text)
         myh.Parameters.AddWithValue("@vchno1", vchno.Text)
 

@@ -30,7 +30,7 @@ Public Class Purchase
         If IsDBNull(drd.Item(0)) = True Then
             iji11 = 0
         Else
-            iji11 = CType(drd.Item(0), Int64)
+            iji11 = drd.Item(0)
         End If
         drd.Close()
         vchno.Text = iji11 + 1
@@ -142,7 +142,7 @@ Public Class Purchase
                 If IsDBNull(drd.Item(0)) = True Then
                     iji11 = 0
                 Else
-                    iji11 = CType(drd.Item(0), Int64)
+                    iji11 = drd.Item(0)
                 End If
                 drd.Close()
                 vchno.Text = iji11 + 1
@@ -414,9 +414,9 @@ Public Class Purchase
         cmmd.Parameters.AddWithValue("?", vchtype.Text)
         cmmd.Parameters.AddWithValue("?", cucode.Text)
         cmmd.Parameters.AddWithValue("?", partyname.Text)
-        cmmd.Parameters.AddWithValue("?", CStr(0))
+        cmmd.Parameters.AddWithValue("?", "0")
         cmmd.Parameters.AddWithValue("?", amount.Text)
-        cmmd.Parameters.AddWithValue("?", CStr(0))
+        cmmd.Parameters.AddWithValue("?", "0")
         cmmd.Parameters.AddWithValue("?", remark.Text)
         cmmd.Parameters.AddWithValue("?", vchno.Text)
         cmmd.ExecuteNonQuery()

@@ -517,8 +517,8 @@ Public Class Sale
             ' The debit value is the amount text as shown, already currency-formatted by
             ' FormatCurrency. Credit and balance are written as 0.
             cmd2.Parameters.AddWithValue("?", amount.Text)
-            cmd2.Parameters.AddWithValue("?", CStr(0))
-            cmd2.Parameters.AddWithValue("?", CStr(0))
+            cmd2.Parameters.AddWithValue("?", "0")
+            cmd2.Parameters.AddWithValue("?", "0")
             cmd2.Parameters.AddWithValue("?", remark.Text)
             ' The same voucher number fills both vchno and vchno1. The next-number lookup reads
             ' vchno1.
