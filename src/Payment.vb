@@ -224,7 +224,6 @@ Public Class Payment
 
         Try
 
-            Dim counter As Boolean = False
             Select Case e.KeyCode
                 Case Keys.Down
                     e.Handled = True
@@ -288,7 +287,6 @@ Public Class Payment
         'Data Table
         Dim mydr As OleDbDataReader
         Dim dt1 As New DataTable
-        Dim rec As Int64 = 0
         dt1.Columns.Add(New DataColumn("ID", typrString))
 
         dt1.Columns.Add(New DataColumn("Party Name", typrString))
@@ -315,7 +313,6 @@ Public Class Payment
             dr("ContactNo") = mydr(2)
 
             dt1.Rows.Add(dr)
-            rec += 1
         Loop
         'Ending Values
         mydr.Close()
@@ -346,7 +343,6 @@ Public Class Payment
             ' Up on the first row returns to the search box. On other rows the grid moves up
             ' normally.
             If temp2.CurrentRow.Index = 0 Then
-                Dim counter As Boolean = False
                 Select Case e.KeyCode
 
                     Case Keys.Up

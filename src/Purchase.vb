@@ -216,7 +216,6 @@ Public Class Purchase
 
     Private Sub partyname_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles partyname.KeyDown
         Try
-            Dim kkkfgh As Boolean = False
             Select Case e.KeyCode
                 Case Keys.Down
                     e.Handled = True
@@ -274,7 +273,6 @@ Public Class Purchase
         Dim drd As OleDbDataReader
 
         Dim dt As DataTable = New DataTable
-        Dim getval As Int64 = 0
 
         dt.Columns.Add(New DataColumn("ID", typrString))
         dt.Columns.Add(New DataColumn("Party Name", typrString))
@@ -299,7 +297,6 @@ Public Class Purchase
             dr("Party Name") = drd.Item(1)
             dr("ContactNo") = drd.Item(2)
             dt.Rows.Add(dr)
-            getval = getval + 1
         End While
         drd.Close()
         ' Columns 0 to 2 of ledgerdetail are taken as code, name and contact number. Pressing
@@ -517,7 +514,6 @@ Public Class Purchase
             ' swallowed.
             If temp2.CurrentRow.Index = 0 Then
 
-                Dim keyreturnbool As Boolean = False
                 Select Case e.KeyCode
 
                     Case Keys.Up

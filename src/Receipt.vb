@@ -230,7 +230,6 @@ Public Class Receipt
 
     Private Sub partyname_KeyDown(sender As Object, e As KeyEventArgs) Handles partyname.KeyDown
         Try
-            Dim ctrl As Boolean = False
             Select Case e.KeyCode
                 Case Keys.Down
                     e.Handled = True
@@ -293,8 +292,6 @@ Public Class Receipt
         cn.Open()
         Dim reader As OleDbDataReader
         Dim temp As DataTable = New DataTable
-        Dim row As Long
-        row = 0
         temp.Columns.Add(New DataColumn("ID", typrString))
         temp.Columns.Add(New DataColumn("Party Name", typrString))
         temp.Columns.Add(New DataColumn("ContactNo", typrString))
@@ -315,7 +312,6 @@ Public Class Receipt
             temprow("Party Name") = reader.Item(1)
             temprow("ContactNo") = reader.Item(2)
             temp.Rows.Add(temprow)
-            row = row + 1
 
         End While
         reader.Close()
@@ -346,7 +342,6 @@ Public Class Receipt
             ' Up on the first row returns to the party field. If CurrentRow is Nothing the
             ' exception is swallowed.
             If temp2.CurrentRow.Index = 0 Then
-                Dim ctrl As Boolean = False
                 Select Case e.KeyCode
                     Case Keys.Up
                         e.Handled = True

@@ -210,7 +210,6 @@ Public Class Sale
     Private Sub partyname_KeyDown(sender As Object, e As KeyEventArgs) Handles partyname.KeyDown
         Try
 
-            Dim a4 As Boolean = False
             Select Case e.KeyCode
                 Case Keys.Down
                     ' Handled stops the caret from moving. Down arrow opens the list and moves
@@ -273,7 +272,6 @@ Public Class Sale
         cn2.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source= '" & pname1 & "';Jet OLEDB:Database Password="
         cn2.Open()
         Dim dt1 As New DataTable
-        Dim list1 As Long = 0
         ' Cell 0 holds the party code and cell 1 the name. The Enter handlers copy these two into
         ' cucode and partyname.
         dt1.Columns.Add(New DataColumn("ID", typrString))
@@ -293,7 +291,6 @@ Public Class Sale
             nr("Party Name") = rd2.Item(1)
             nr("ContactNo") = rd2.Item(2)
             dt1.Rows.Add(nr)
-            list1 = list1 + 1
 
         End While
         rd2.Close()
@@ -324,7 +321,6 @@ Public Class Sale
         Try
             ' Up on the first row returns to the search box instead of staying on the grid.
             If temp2.CurrentRow.Index = 0 Then
-                Dim a1 As Boolean = False
                 Select Case e.KeyCode
                     Case Keys.Up
                         e.Handled = True
