@@ -85,9 +85,9 @@ Public Class Sale
                     brarovo.Text = ""
                     partyname.Focus()
                 Else
-                    Dim msgboxresult As Object
-                    msgboxresult = MsgBox("This Voucher No Already Do You Want To Edit ? ", MsgBoxStyle.YesNo)
-                    If msgboxresult = MsgBoxResult.No Then
+                    Dim answer As Object
+                    answer = MsgBox("This Voucher No Already Do You Want To Edit ? ", MsgBoxStyle.YesNo)
+                    If answer = MsgBoxResult.No Then
                         brarovo.Text = ""
                         vchno.Focus()
                     Else
@@ -225,14 +225,14 @@ Public Class Sale
         End Try
         If e.KeyCode = Keys.Enter Then
             Try
-                Dim column1 As Long
-                ' The loop only counts rows, so column1 ends equal to temp2.RowCount.
+                Dim totcount As Long
+                ' The loop only counts rows, so totcount ends equal to temp2.RowCount.
                 For i = 0 To temp2.RowCount - 1
-                    column1 = column1 + 1
+                    totcount = totcount + 1
                 Next
                 ' A single match is picked at once. With several matches, or none, focus goes to
                 ' the list for an explicit choice.
-                If column1 = 1 Then
+                If totcount = 1 Then
                     cucode.Text = temp2.SelectedRows(0).Cells(0).Value
                     partyname.Text = temp2.SelectedRows(0).Cells(1).Value
                     ptemp2.Visible = False
@@ -461,9 +461,9 @@ Public Class Sale
     ''' entry.
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Dim msgboxresult As Object
-        msgboxresult = MsgBox("Do You Want To Save And Edit ? ", MsgBoxStyle.YesNo)
-        If msgboxresult = MsgBoxResult.No Then
+        Dim answer As Object
+        answer = MsgBox("Do You Want To Save And Edit ? ", MsgBoxStyle.YesNo)
+        If answer = MsgBoxResult.No Then
 
         Else
             Dim pname1 As String = Application.StartupPath + "\data.mdb"
@@ -551,9 +551,9 @@ Public Class Sale
     ''' refreshed.
     ''' </summary>
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-        Dim msgboxresult As Object
-        msgboxresult = MsgBox("Do You Want To Delete ? ", MsgBoxStyle.YesNo)
-        If msgboxresult = MsgBoxResult.No Then
+        Dim answer As Object
+        answer = MsgBox("Do You Want To Delete ? ", MsgBoxStyle.YesNo)
+        If answer = MsgBoxResult.No Then
 
         Else
             Dim pname1 As String = Application.StartupPath + "\data.mdb"
