@@ -26,14 +26,14 @@ Public Class Purchase
         cmmd.CommandText = "select max(vchno1) from drcr"
         Dim drd As OleDbDataReader = cmmd.ExecuteReader
         drd.Read()
-        Dim iji11 As Int64
+        Dim vch As Int64
         If IsDBNull(drd.Item(0)) = True Then
-            iji11 = 0
+            vch = 0
         Else
-            iji11 = drd.Item(0)
+            vch = drd.Item(0)
         End If
         drd.Close()
-        vchno.Text = iji11 + 1
+        vchno.Text = vch + 1
         locd.Close()
         ptemp2.Visible = False
     End Sub
@@ -81,10 +81,10 @@ Public Class Purchase
                 locd.Open()
                 cmmd.CommandText = "select vchno from drcr where vchno=?"
                 cmmd.Parameters.AddWithValue("?", vchno.Text)
-                Dim ijivch As String = cmmd.ExecuteScalar()
+                Dim vch As String = cmmd.ExecuteScalar()
                 ' ExecuteScalar returns Nothing when no row matches, and in Visual Basic Nothing
                 ' compares equal to "", so an unused number counts as new.
-                If ijivch = "" Then
+                If vch = "" Then
                     jatin.Text = ""
                     partyname.Focus()
                 Else
@@ -138,14 +138,14 @@ Public Class Purchase
                 cmmd.CommandText = "select max(vchno1) from drcr"
                 Dim drd As OleDbDataReader = cmmd.ExecuteReader
                 drd.Read()
-                Dim iji11 As Int64
+                Dim vch As Int64
                 If IsDBNull(drd.Item(0)) = True Then
-                    iji11 = 0
+                    vch = 0
                 Else
-                    iji11 = drd.Item(0)
+                    vch = drd.Item(0)
                 End If
                 drd.Close()
-                vchno.Text = iji11 + 1
+                vchno.Text = vch + 1
                 locd.Close()
             End If
         End If
@@ -227,17 +227,17 @@ Public Class Purchase
         End Try
 
 
-        Dim discnts As Int64
+        Dim totcount As Int64
         ' The loop count equals temp2.RowCount. An error here, such as no selected row, is
         ' swallowed and focus stays put.
         If e.KeyCode = Keys.Enter Then
             Try
                 For ini = 0 To temp2.RowCount - 1
-                    discnts = discnts + 1
+                    totcount = totcount + 1
                 Next
                 ' The selected row is taken on Enter only when the search left exactly one match.
                 ' With more or none, focus moves to the grid for a choice.
-                If discnts = 1 Then
+                If totcount = 1 Then
                     cucode.Text = temp2.SelectedRows(0).Cells(0).Value
                     partyname.Text = temp2.SelectedRows(0).Cells(1).Value
                     ptemp2.Visible = False
@@ -381,14 +381,14 @@ Public Class Purchase
             Dim drd As OleDbDataReader
             drd = cmmd.ExecuteReader
             drd.Read()
-            Dim iji11 As Int64
+            Dim vch As Int64
             If IsDBNull(drd.Item(0)) = True Then
-                iji11 = 0
+                vch = 0
             Else
-                iji11 = drd.Item(0)
+                vch = drd.Item(0)
             End If
             drd.Close()
-            vchno.Text = iji11 + 1
+            vchno.Text = vch + 1
         Else
             ' Editing replaces rather than updates: the old row, matched by the party code and the
             ' voucher number it was loaded with (jatin's Tag and text), is deleted, its party's
@@ -423,14 +423,14 @@ Public Class Purchase
         Dim drd2 As OleDbDataReader
         drd2 = cmmd.ExecuteReader
         drd2.Read()
-        Dim iji2 As Int64
+        Dim novch As Int64
         If IsDBNull(drd2.Item(0)) = True Then
-            iji2 = 0
+            novch = 0
         Else
-            iji2 = drd2.Item(0)
+            novch = drd2.Item(0)
         End If
         drd2.Close()
-        vchno.Text = iji2 + 1
+        vchno.Text = novch + 1
         partyname.Text = ""
         remark.Text = ""
         amount.Text = "0.00"
@@ -463,14 +463,14 @@ Public Class Purchase
             Dim drd As OleDbDataReader
             drd = cmmd.ExecuteReader
             drd.Read()
-            Dim iji11 As Int64
+            Dim vch As Int64
             If IsDBNull(drd.Item(0)) = True Then
-                iji11 = 0
+                vch = 0
             Else
-                iji11 = drd.Item(0)
+                vch = drd.Item(0)
             End If
             drd.Close()
-            vchno.Text = iji11 + 1
+            vchno.Text = vch + 1
         Else
             cmmd.CommandText = "delete from drcr where  cucode=? and vchno=?"
             cmmd.Parameters.AddWithValue("?", jatin.Tag)
@@ -483,14 +483,14 @@ Public Class Purchase
         Dim drd2 As OleDbDataReader
         drd2 = cmmd.ExecuteReader
         drd2.Read()
-        Dim iji2 As Int64
+        Dim novch As Int64
         If IsDBNull(drd2.Item(0)) = True Then
-            iji2 = 0
+            novch = 0
         Else
-            iji2 = drd2.Item(0)
+            novch = drd2.Item(0)
         End If
         drd2.Close()
-        vchno.Text = iji2 + 1
+        vchno.Text = novch + 1
         partyname.Text = ""
         remark.Text = ""
         amount.Text = "0.00"
@@ -565,8 +565,8 @@ Public Class Purchase
                 ' Only text that passes IsNumeric reaches the Decimal conversion. For example,
                 ' 1250 is redisplayed as a currency string such as 1,250.00 with the culture's
                 ' symbol.
-                Dim sdf As Decimal = amount.Text
-                amount.Text = FormatCurrency(sdf)
+                Dim am As Decimal = amount.Text
+                amount.Text = FormatCurrency(am)
                 remark.Focus()
             Else
                 MsgBox("Not Valid")
@@ -594,8 +594,8 @@ Public Class Purchase
         If e.KeyCode = Keys.Tab Then
             e.IsInputKey = True
             If IsNumeric(amount.Text) Then
-                Dim sdf As Decimal = amount.Text
-                amount.Text = FormatCurrency(sdf)
+                Dim am As Decimal = amount.Text
+                amount.Text = FormatCurrency(am)
                 remark.Focus()
             Else
                 MsgBox("Not Valid")
