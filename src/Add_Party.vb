@@ -39,24 +39,24 @@ Public Class Add_Party
 
             Dim dr As OleDbDataReader = cmd1.ExecuteReader
             dr.Read()
-            Dim brbr As Long
+            Dim maxcode As Long
             If IsDBNull(dr(0)) = True Then
-                brbr = 0
+                maxcode = 0
             Else
-                brbr = dr(0)
+                maxcode = dr(0)
             End If
             dr.Close()
             ' The code shown here is provisional. The save computes it again for a new party, so
             ' it can change if another party is added in between.
-            cucode.Text = brbr + 1
+            cucode.Text = maxcode + 1
             cmd1.CommandText = "select lname from ledgerdetail where lname=?"
             cmd1.Parameters.AddWithValue("?", partyname.Text)
 
-            Dim jj As String
+            Dim lname As String
             ' ExecuteScalar returns Nothing when no row matches. In VB, Nothing = "" is True, so
             ' the empty branch means the name is new.
-            jj = cmd1.ExecuteScalar()
-            If jj = "" Then
+            lname = cmd1.ExecuteScalar()
+            If lname = "" Then
             Else
                 ' This only warns. Focus still moves to contactno below, and the save does not
                 ' repeat the check.
@@ -113,20 +113,20 @@ Public Class Add_Party
 
             Dim dr As OleDbDataReader = cmd1.ExecuteReader
             dr.Read()
-            Dim brbr As Long
+            Dim maxcode As Long
             If IsDBNull(dr(0)) = True Then
-                brbr = 0
+                maxcode = 0
             Else
-                brbr = dr(0)
+                maxcode = dr(0)
             End If
             dr.Close()
-            cucode.Text = brbr + 1
+            cucode.Text = maxcode + 1
             cmd1.CommandText = "select lname from ledgerdetail where lname=?"
             cmd1.Parameters.AddWithValue("?", partyname.Text)
 
-            Dim jj As String
-            jj = cmd1.ExecuteScalar()
-            If jj = "" Then
+            Dim lname As String
+            lname = cmd1.ExecuteScalar()
+            If lname = "" Then
             Else
                 MsgBox("This Party Already Exits")
                 partyname.Focus()
@@ -493,15 +493,15 @@ Public Class Add_Party
 
                 Dim dr As OleDbDataReader = cmd1.ExecuteReader
                 dr.Read()
-                Dim brbr As Long
+                Dim maxcode As Long
 
                 If IsDBNull(dr(0)) = True Then
-                    brbr = 0
+                    maxcode = 0
                 Else
-                    brbr = dr(0)
+                    maxcode = dr(0)
                 End If
                 dr.Close()
-                cucode.Text = brbr + 1
+                cucode.Text = maxcode + 1
             Else
 
                 ' Only the opening row of drcr (vchno '0') is removed here. Other drcr rows for
@@ -564,15 +564,15 @@ Public Class Add_Party
 
                 Dim dr As OleDbDataReader = cmd1.ExecuteReader
                 dr.Read()
-                Dim brbr As Long
+                Dim maxcode As Long
 
                 If IsDBNull(dr(0)) = True Then
-                    brbr = 0
+                    maxcode = 0
                 Else
-                    brbr = dr(0)
+                    maxcode = dr(0)
                 End If
                 dr.Close()
-                cucode.Text = brbr + 1
+                cucode.Text = maxcode + 1
             Else
                 cucode.Text = brarovo.Text
                 cmd1.CommandText = "delete from ledgerdetail where cucode=?"
