@@ -21,8 +21,7 @@ Public Class Change_Password
         Dim cmd As New OleDbCommand
         cmd.Connection = conn
         'OLEDB connection string
-        conn.ConnectionString = ("Provider=Microsoft.Jet.OLEDB.4.0;" + _
-           ("Data Source= '" + (abc + ("';Jet OLEDB:Database Password="))))
+        conn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source= '" + abc + "';Jet OLEDB:Database Password="
         conn.Open()
         ' Write the SQL Statement for database here'
 

@@ -95,7 +95,7 @@ Public Class Receipt
                     brarovo.Text = ""
                     partyname.Focus()
                 Else
-                    Dim a As Object = MsgBox("This Voucher No Already Do You Want To Edit ? ", MsgBoxStyle.YesNo, )
+                    Dim a As Object = MsgBox("This Voucher No Already Do You Want To Edit ? ", MsgBoxStyle.YesNo)
 
                     If a = vbNo Then
                         brarovo.Text = ""
@@ -484,7 +484,7 @@ Public Class Receipt
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
 
         ' A "No" answer returns before the database is touched.
-        Dim a As Object = MsgBox("Do You Want To Save And Edit ? ", MsgBoxStyle.YesNo, )
+        Dim a As Object = MsgBox("Do You Want To Save And Edit ? ", MsgBoxStyle.YesNo)
 
         If a = vbNo Then
             Exit Sub
@@ -577,7 +577,7 @@ Public Class Receipt
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
 
-        Dim a As Object = MsgBox("Do You Want To Delete ? ", MsgBoxStyle.YesNo, )
+        Dim a As Object = MsgBox("Do You Want To Delete ? ", MsgBoxStyle.YesNo)
 
         If a = vbNo Then
             Exit Sub
