@@ -14,14 +14,14 @@ Public Class Change_Password
             Exit Sub
         End If
 
-        Dim abc As String
-        abc = Application.StartupPath + "\data.mdb"
+        Dim strpath As String
+        strpath = Application.StartupPath + "\data.mdb"
 
         Dim conn As New OleDbConnection
         Dim cmd As New OleDbCommand
         cmd.Connection = conn
         'OLEDB connection string
-        conn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source= '" + abc + "';Jet OLEDB:Database Password="
+        conn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source= '" + strpath + "';Jet OLEDB:Database Password="
         conn.Open()
         ' Write the SQL Statement for database here'
 
