@@ -8,7 +8,7 @@ Partial Public Class DashBoard
     Dim connectionstring, datasource As String
     Dim myconnection As New OleDbConnection()
     Dim mycommand As New OleDbCommand(), mycommand1 As New OleDbCommand()
-    Dim dateString, dateString1 As Date
+    Dim fromdate, todate As Date
     datasource = Application.StartupPath + "\data.mdb"
     mycommand.Connection = myconnection
     mycommand1.Connection = myconnection
@@ -20,17 +20,17 @@ Partial Public Class DashBoard
     mycommand1.ExecuteNonQuery()
 
     Dim ab As OleDbDataReader
-    dateString = dated.Value
-    dateString1 = dated1.Value
+    fromdate = dated.Value
+    todate = dated1.Value
     mycommand.CommandText = "select * from drcr   order by dated1"
     ab = mycommand.ExecuteReader()
-    Dim sbstr1 As Date
+    Dim entrydate As Date
     While ab.Read()
       ' Column 0 must hold a date. CDate throws on null or on text it cannot parse.
-      sbstr1 = CDate(ab(0))
+      entrydate = CDate(ab(0))
       ' Both ends are inclusive, and the comparison uses the full picker values, including time of
       ' day.
-      If dateString <= sbstr1 And dateString1 >= sbstr1 Then
+      If fromdate <= entrydate And todate >= entrydate Then
         mycommand1.CommandText = "insert into drcrtemp(dated,dated1,vchno,vchtype,cucode,particular,debit,credit,balance,remark,status)values(?,?,?,?,?,?,?,?,?,?,?)"
         ' The command is reused for every row. OLE DB binds "?" by position, so earlier values
         ' must be cleared.
