@@ -10,31 +10,31 @@ Partial Public Class DashBoard
     ''' </summary>
     Private Sub Button14_Click(sender As Object, e As EventArgs) Handles Button14.Click
 
-        Dim datacodeall As String = Application.StartupPath & "\data.mdb"
+        Dim strpath As String = Application.StartupPath & "\data.mdb"
 
         Dim cn5 As OleDbConnection = New OleDbConnection
         Dim cmdmain9 As OleDbCommand = New OleDbCommand
         cmdmain9.Connection = cn5
         ' The database is data.mdb in the executable's folder. The Jet 4.0 provider has no 64-bit
         ' version, so this works only in a 32-bit process.
-        cn5.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source= '" & datacodeall & "';Jet OLEDB:Database Password="
+        cn5.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source= '" & strpath & "';Jet OLEDB:Database Password="
         cn5.Open()
 
         Dim dr5 As OleDbDataReader
         'Opens the excel
         Dim ObjExcel As Excel.Application = CreateObject("Excel.Application")
-        Dim MyWorkbooks As Excel.Workbook
+        Dim MyWorkbook As Excel.Workbook
         Dim MySheet As Excel.Worksheet
 
         'creates a new workbook
-        MyWorkbooks = ObjExcel.Workbooks.Add
+        MyWorkbook = ObjExcel.Workbooks.Add
         'Shows the excel
         ObjExcel.Visible = True
 
-        MySheet = MyWorkbooks.ActiveSheet
+        MySheet = MyWorkbook.ActiveSheet
         ' This replaces the active sheet just fetched and looks the sheet up by name, so the new
         ' workbook's first sheet must be called Sheet1 or this call throws.
-        MySheet = MyWorkbooks.Worksheets("Sheet1")
+        MySheet = MyWorkbook.Worksheets("Sheet1")
         Dim cval As Object 'Cell Value
 
         Dim cnti As Long = 0
@@ -43,8 +43,8 @@ Partial Public Class DashBoard
         ' for the header row and once per record.
         cnti = cnti + 1
 
-        Dim celll As String = "A" & cnti
-        cval = MySheet.Range(celll)
+        Dim cell As String = "A" & cnti
+        cval = MySheet.Range(cell)
         cval.Font.Size = "14"
         cval.Font.Bold = True
         cval.Font.color = Color.DarkBlue
@@ -57,8 +57,8 @@ Partial Public Class DashBoard
 
         cval.Value = ("Daybook")
         cnti = cnti + 1
-        celll = "A" & cnti
-        cval = MySheet.Range(celll)
+        cell = "A" & cnti
+        cval = MySheet.Range(cell)
         cval.Font.Size = "12"
         cval.Font.Bold = True
         cval.Font.color = Color.Black
@@ -69,8 +69,8 @@ Partial Public Class DashBoard
         cval.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
         cval.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
         cval.Value = ("Date")
-        celll = "B" & cnti
-        cval = MySheet.Range(celll)
+        cell = "B" & cnti
+        cval = MySheet.Range(cell)
         cval.Font.Size = "12"
         cval.Font.Bold = True
         cval.Font.color = Color.Black
@@ -81,8 +81,8 @@ Partial Public Class DashBoard
         cval.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
         cval.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
         cval.Value = ("Party Name")
-        celll = "C" & cnti
-        cval = MySheet.Range(celll)
+        cell = "C" & cnti
+        cval = MySheet.Range(cell)
         cval.Font.Size = "12"
         cval.Font.Bold = True
         cval.Font.color = Color.Black
@@ -93,8 +93,8 @@ Partial Public Class DashBoard
         cval.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
         cval.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
         cval.Value = ("Debit")
-        celll = "D" & cnti
-        cval = MySheet.Range(celll)
+        cell = "D" & cnti
+        cval = MySheet.Range(cell)
         cval.Font.Size = "12"
         cval.Font.Bold = True
         cval.Font.color = Color.Black
@@ -105,8 +105,8 @@ Partial Public Class DashBoard
         cval.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
         cval.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
         cval.Value = ("Credit")
-        celll = "E" & cnti
-        cval = MySheet.Range(celll)
+        cell = "E" & cnti
+        cval = MySheet.Range(cell)
         cval.Font.Size = "12"
         cval.Font.Bold = True
         cval.Font.color = Color.Black
@@ -117,8 +117,8 @@ Partial Public Class DashBoard
         cval.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
         cval.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
         cval.Value = ("VchNo")
-        celll = "F" & cnti
-        cval = MySheet.Range(celll)
+        cell = "F" & cnti
+        cval = MySheet.Range(cell)
         cval.Font.Size = "12"
         cval.Font.Bold = True
         cval.Font.color = Color.Black
@@ -129,8 +129,8 @@ Partial Public Class DashBoard
         cval.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
         cval.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
         cval.Value = ("VChType")
-        celll = "G" & cnti
-        cval = MySheet.Range(celll)
+        cell = "G" & cnti
+        cval = MySheet.Range(cell)
         cval.Font.Size = "12"
         cval.Font.Bold = True
         cval.Font.color = Color.Black
@@ -154,8 +154,8 @@ Partial Public Class DashBoard
 
             ' Columns A to G take reader fields 0, 5, 6, 7, 2, 3 and 9 by position, so adding or
             ' reordering columns in drcrtemp shifts every value because the query uses select *.
-            celll = "A" & cnti
-            cval = MySheet.Range(celll)
+            cell = "A" & cnti
+            cval = MySheet.Range(cell)
             cval.Font.Size = "10"
             cval.Font.color = Color.Black
             cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlDash
@@ -164,8 +164,8 @@ Partial Public Class DashBoard
             cval.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
             cval.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
             cval.Value = (dr5(0))
-            celll = "B" & cnti
-            cval = MySheet.Range(celll)
+            cell = "B" & cnti
+            cval = MySheet.Range(cell)
             cval.Font.Size = "10"
             cval.Font.color = Color.Black
             cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlDash
@@ -174,8 +174,8 @@ Partial Public Class DashBoard
             cval.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
             cval.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
             cval.Value = (dr5(5))
-            celll = "C" & cnti
-            cval = MySheet.Range(celll)
+            cell = "C" & cnti
+            cval = MySheet.Range(cell)
             cval.Font.Size = "10"
             cval.Font.color = Color.Black
             cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlDash
@@ -187,8 +187,8 @@ Partial Public Class DashBoard
             ' C and D hold text, not numbers; under en-US, 1500 becomes "$1,500.00" and Excel
             ' formulas will not sum it.
             cval.Value = (FormatCurrency(dr5(6)))
-            celll = "D" & cnti
-            cval = MySheet.Range(celll)
+            cell = "D" & cnti
+            cval = MySheet.Range(cell)
             cval.Font.Size = "10"
             cval.Font.color = Color.Black
             cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlDash
@@ -197,8 +197,8 @@ Partial Public Class DashBoard
             cval.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
             cval.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
             cval.Value = (FormatCurrency(dr5(7)))
-            celll = "E" & cnti
-            cval = MySheet.Range(celll)
+            cell = "E" & cnti
+            cval = MySheet.Range(cell)
             cval.Font.Size = "10"
             cval.Font.color = Color.Black
             cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlDash
@@ -207,8 +207,8 @@ Partial Public Class DashBoard
             cval.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
             cval.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
             cval.Value = (dr5(2))
-            celll = "F" & cnti
-            cval = MySheet.Range(celll)
+            cell = "F" & cnti
+            cval = MySheet.Range(cell)
             cval.Font.Size = "10"
             cval.Font.color = Color.Black
             cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlDash
@@ -217,8 +217,8 @@ Partial Public Class DashBoard
             cval.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
             cval.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
             cval.Value = (dr5(3))
-            celll = "G" & cnti
-            cval = MySheet.Range(celll)
+            cell = "G" & cnti
+            cval = MySheet.Range(cell)
             cval.Font.Size = "10"
             cval.Font.color = Color.Black
             cval.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlDash
