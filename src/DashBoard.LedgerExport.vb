@@ -64,14 +64,14 @@ Partial Public Class DashBoard
 
             ' CreateObject binds to whatever Excel is registered on the machine, so Excel must be
             ' installed for this line to succeed.
-            Dim i As Microsoft.Office.Interop.Excel.Application = CreateObject("Excel.Application")
+            Dim app As Microsoft.Office.Interop.Excel.Application = CreateObject("Excel.Application")
             Dim wb As Microsoft.Office.Interop.Excel.Workbook
             Dim ws As Microsoft.Office.Interop.Excel.Worksheet
 
-            wb = i.Workbooks.Add
+            wb = app.Workbooks.Add
             ' Excel is made visible before any cell is filled, so the user watches the rows appear
             ' and keeps the workbook afterwards.
-            i.Visible = True
+            app.Visible = True
             ws = wb.ActiveSheet
 
 
